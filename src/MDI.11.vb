@@ -498,8 +498,8 @@ Partial Public Class MDI
                     Dim fShowText As Form
                     For Each fShowText In m_colShowText
                         'if the form text starts with the title of the microdata form then show contents
-                        If fShowText.Text.StartsWith(g_strGEN_MICRODATA_VIEWER_TITLE) AndAlso TypeOf (fShowText) Is ShowText Then
-                            CType(fShowText, ShowText).txtText.Text = GetFileContent(strMicroDataFile).Trim
+                        If fShowText.Text.StartsWith(g_strGEN_MICRODATA_VIEWER_TITLE) AndAlso TypeOf (fShowText) Is ShowRichText Then
+                            CType(fShowText, ShowRichText).rtbRichText.Text = GetFileContent(strMicroDataFile).Trim
                         End If
                     Next
                 Else

@@ -277,12 +277,12 @@ Partial Class MDI
     Private Function GetFileName(ByVal strFullPath As String) As String
         ' With no backslash, LastIndexOf gives -1 and the whole string is returned. For example,
         ' "C:\Sims\base.sim" gives "base.sim".
-        Return strFullPath.Substring(CInt(strFullPath.LastIndexOf("\") + 1))
+        Return strFullPath.Substring(CInt(strFullPath.LastIndexOfAny("\/".ToCharArray) + 1))
     End Function
     Private Function GetPath(ByVal strFullPath As String) As String
         ' With no backslash, Substring(0, -1) throws ArgumentOutOfRangeException. For example,
         ' "C:\Sims\base.sim" gives "C:\Sims".
-        Return strFullPath.Substring(0, CInt(strFullPath.LastIndexOf("\")))
+        Return strFullPath.Substring(0, CInt(strFullPath.LastIndexOfAny("\/".ToCharArray)))
     End Function
     Private Function GetFileStem(ByVal strFileName As String) As String
         ' Cuts at the last dot, so "a.b.sim" gives "a.b". A name with no dot throws.

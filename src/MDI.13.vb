@@ -205,7 +205,7 @@ Partial Public Class MDI
     ''' <summary>
     ''' Opens a table form and adds it to the collection of open tables
     ''' </summary>
-    Friend Function OpenTableForm(ByVal strTableKey As String, ByVal ptLocation As Point, ByVal szSize As Size) As System.Windows.Forms.Form
+    Friend Function OpenTableForm(ByVal strTableKey As String, ByVal ptLocation As Point, Optional ByVal szSize As Size = Nothing) As System.Windows.Forms.Form
         Try
             Dim objDatatable As DataTable
             Dim objShowTable As ShowTable
@@ -487,7 +487,7 @@ BeginCascade:
             MessageBox.Show((objException.TargetSite.Name & ": " & objException.Message & Environment.NewLine & objException.StackTrace), g_strRuntimeErrormsg, MessageBoxButtons.OK)
         End Try
     End Sub
-    Private Sub MDI_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MDI_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim objSize As Size = tabParameters.Size
         ' Computed before the Try from the client height at load time, leaving 55 pixels below the
         ' panel.
@@ -591,6 +591,16 @@ BeginCascade:
 
         Cursor = Cursors.WaitCursor
         OpenExistingSimulation("", "", False)
+        Cursor = Cursors.Default
+
+    End Sub
+
+    'The recent simulation menu items read "<folder>\<name>".
+    Private Sub mnuFileRecent_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Dim strRecent As String = CType(sender, MenuItem).Text
+        Cursor = Cursors.WaitCursor
+        OpenExistingSimulation(GetPath(strRecent), GetFileName(strRecent) & ".cpr", True)
         Cursor = Cursors.Default
 
     End Sub

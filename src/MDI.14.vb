@@ -197,6 +197,35 @@ Partial Public Class MDI
         End Try
     End Sub
 
+    ' Copy and Paste act on the active window: the selection of its text box, or the table of a
+    ' parameter editor that holds one.
+    Friend Sub Copy()
+        If IsNothing(ActiveMdiChild) Then Exit Sub
+        If IsTableEditor(ActiveMdiChild) Then
+            CType(ActiveMdiChild, ParameterEditor).CopyTableToClipboard()
+        ElseIf TypeOf ActiveMdiChild.ActiveControl Is TextBoxBase Then
+            CType(ActiveMdiChild.ActiveControl, TextBoxBase).Copy()
+        End If
+    End Sub
+
+    Friend Sub Paste()
+        If IsNothing(ActiveMdiChild) Then Exit Sub
+        If IsTableEditor(ActiveMdiChild) Then
+            CType(ActiveMdiChild, ParameterEditor).PasteClipboardToTable()
+        ElseIf TypeOf ActiveMdiChild.ActiveControl Is TextBoxBase Then
+            CType(ActiveMdiChild.ActiveControl, TextBoxBase).Paste()
+        End If
+    End Sub
+
+    Private Function IsTableEditor(ByVal frmChild As Form) As Boolean
+        If Not TypeOf frmChild Is ParameterEditor Then Return False
+        Select Case CType(frmChild, ParameterEditor).ParameterType
+            Case g_enuParmType.vector, g_enuParmType.table, g_enuParmType.lookup_xy, g_enuParmType.lookup_slope
+                Return True
+        End Select
+        Return False
+    End Function
+
     '    '**************************************************************************
     '    '   View Menu
     '    '**************************************************************************

@@ -8,6 +8,30 @@ Partial Public Class MDI
 	Inherits System.Windows.Forms.Form
 
 #Region "Components"
+	Public Sub New()
+		MyBase.New()
+
+		'This call is required by the Windows Form Designer.
+		InitializeComponent()
+
+		'The editor and viewer collections and the hidden tab pages are used before any simulation is opened.
+		m_colCtlParameterEditors = New Collection
+		m_colAdjParameterEditors = New Collection
+		m_colBTTParameterEditors = New Collection
+		m_colVTTParameterEditors = New Collection
+		m_colShowTable = New Collection
+		m_colShowText = New Collection
+		DeletedTabPages = New ArrayList
+	End Sub
+
+	Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+		If disposing Then
+			If Not (components Is Nothing) Then
+				components.Dispose()
+			End If
+		End If
+		MyBase.Dispose(disposing)
+	End Sub
 #End Region
 
 End Class

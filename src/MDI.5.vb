@@ -250,7 +250,7 @@ Partial Public Class MDI
         End Try
     End Sub
 
-    Friend Function OpenParameterForm(ByVal tn As TreeNode, ByVal colParams As ParameterCollection, ByVal ptLocation As Point, ByVal szSize As Size) As Form
+    Friend Function OpenParameterForm(ByVal tn As TreeNode, ByVal colParams As ParameterCollection, ByVal ptLocation As Point, Optional ByVal szSize As Size = Nothing) As Form
 
         Dim objParam As Parameter
         Dim strParname As String
@@ -578,7 +578,7 @@ Partial Public Class MDI
 
 #Region " Viewer Forms "
 
-    Friend Function OpenViewerFormRichText(ByVal enuViewerType As g_enuViewerType, ByVal strFilePathName As String, ByVal strTitle As String, ByVal ptLocation As Point, ByVal szSize As Size) As ShowRichText
+    Friend Function OpenViewerFormRichText(ByVal enuViewerType As g_enuViewerType, ByVal strFilePathName As String, ByVal strTitle As String, ByVal ptLocation As Point, Optional ByVal szSize As Size = Nothing) As ShowRichText
 
         Dim frmView As ShowRichText
         Dim strText As String
@@ -620,7 +620,7 @@ Partial Public Class MDI
     ''' <summary>
     ''' Works like OpenViewerFormRichText but without error and warning highlighting.
     ''' </summary>
-    Friend Function OpenViewerFormText(ByVal enuViewerType As g_enuViewerType, ByVal strFilePathName As String, ByVal strTitle As String, ByVal ptLocation As Point, ByVal szSize As Size) As ShowRichText
+    Friend Function OpenViewerFormText(ByVal enuViewerType As g_enuViewerType, ByVal strFilePathName As String, ByVal strTitle As String, ByVal ptLocation As Point, Optional ByVal szSize As Size = Nothing) As ShowRichText
 
         Dim frmView As ShowRichText
         Dim strText As String

@@ -290,6 +290,7 @@ Partial Public Class MDI
 
                     If blnNoDialog Then
                         result = System.Windows.Forms.DialogResult.OK
+                        strFileStem = GetFileStem(strFileName)
                     Else
                         FilePath = frmOpenSimFileDialog.FileName
                         strFileName = GetFileName(FilePath)

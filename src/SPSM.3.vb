@@ -66,6 +66,7 @@ Partial Module SPSM
                         Me.CloseFile()
 
                         intParmFileLinePos = 0
+                        g_intSaveParameterFormatTotal = strcolBufferParmFile.Count
 
                         Me.GetNextLine()
 
@@ -361,6 +362,7 @@ Partial Module SPSM
                                     End If
 
                                     ' Display Status Bar
+                                    g_intSaveParameterFormatcounter = intParmFileLinePos
                                     If overwriting = True Then
                                         If is_new_simulation = True Then
                                             ' The "/" is floating-point division, so the fraction

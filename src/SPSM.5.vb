@@ -64,7 +64,7 @@ Partial Friend Module SPSM
                     ' Write the name field and '#' followed by the label
                     strDecimal = objXMLElement.GetAttribute("name")
                     ' The layout's "name" attribute is the key into the collection.
-                    parmParameter = colParamCollection.GetItem(strDecimal)
+                    parmParameter = colParamCollection.Item(strDecimal)
 
                     If parmParameter IsNot Nothing Then   ' if parameter is non-null
 
@@ -344,7 +344,7 @@ Partial Friend Module SPSM
             BaseClear()
         End Sub
 
-        Default Public ReadOnly Property GetItem(ByVal name As String) As Parameter
+        Default Public ReadOnly Property Item(ByVal name As String) As Parameter
             Get
                 ' Returns Nothing when no entry has this name; WriteChildNodes relies on that to
                 ' skip layout entries.

@@ -34,7 +34,11 @@ Partial Friend Module SPSM
 
 
 #Region "Object variables"
-    Friend g_frmMDI As MDI = New MDI
+    Friend g_frmMDI As MDI
+    Friend g_ProgressInfo As New ProgressInfo
+    ' Position and line count of the parameter file being read, for the formatting progress.
+    Friend g_intSaveParameterFormatcounter As Integer
+    Friend g_intSaveParameterFormatTotal As Integer
     Friend g_objConfigInfo As SPSM.AppSettings = New AppSettings       ' <summary>This object holds the configuration info required to access the application settings.</summary>
     Friend g_frmNewSimulation As NewSimulation
 #End Region
@@ -665,6 +669,17 @@ Partial Friend Module SPSM
             Throw
         End Try
     End Function
+
+    ''' <summary>
+    ''' Shows the progress of a long task in the status panel of the main window.
+    ''' </summary>
+    Friend Class ProgressInfo
+        Friend Sub DisplayProgress(ByVal strMessage As String, ByVal dblValue As Double, ByVal intMaximum As Integer)
+            If IsNothing(g_frmMDI) OrElse Not g_frmMDI.IsHandleCreated Then Exit Sub
+            g_frmMDI.sbrStatusBar.Panels(g_enuStatusBarPanel.CurrentStatus).Text = strMessage & " " & CInt(dblValue * 100 / intMaximum).ToString & " %"
+            g_frmMDI.sbrStatusBar.Refresh()
+        End Sub
+    End Class
 
 #End Region
 

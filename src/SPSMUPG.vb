@@ -286,6 +286,10 @@ Public Class SPSMUPG
         BaseTaxTransferParameterDifference
         VariantTaxTransferParameterDifference
     End Enum
+    ' Control Parameter Group (named only by Converter.BuildSimulationString)
+    Public Enum g_enuControlParameterGroups
+        Unknown
+    End Enum
     ' Parameter Type
     Public Enum g_enuParmType
         scalar
@@ -1451,10 +1455,10 @@ Public Class SPSMUPG
                     ' SourceFRE and Hidden stay on the uploaded copies. Every name here came from
                     ' the metadata, so GetItem finds it.
                     For Each temp In colUpLoadedParameters
-                        colParamCollection.GetItem(temp.Name).Value = colUpLoadedParameters.GetItem(temp.Name).Value
-                        colParamCollection.GetItem(temp.Name).Modified = colUpLoadedParameters.GetItem(temp.Name).Modified
-                        colParamCollection.GetItem(temp.Name).Source = colUpLoadedParameters.GetItem(temp.Name).Source
-                        colParamCollection.GetItem(temp.Name).Update = colUpLoadedParameters.GetItem(temp.Name).Update
+                        colParamCollection.Item(temp.Name).Value = colUpLoadedParameters.Item(temp.Name).Value
+                        colParamCollection.Item(temp.Name).Modified = colUpLoadedParameters.Item(temp.Name).Modified
+                        colParamCollection.Item(temp.Name).Source = colUpLoadedParameters.Item(temp.Name).Source
+                        colParamCollection.Item(temp.Name).Update = colUpLoadedParameters.Item(temp.Name).Update
                     Next
                     LoadParameterValuesFromFileV2 = True
                     Exit Function
@@ -2372,7 +2376,7 @@ Public Class SPSMUPG
         ''' Returns Nothing for an unknown name. Matching ignores case, and with a repeated name the
         ''' first entry is returned.
         ''' </summary>
-        Default Public ReadOnly Property GetItem(ByVal name As String) As Parameter
+        Default Public ReadOnly Property Item(ByVal name As String) As Parameter
             Get
                 Return CType(MyBase.BaseGet(name), Parameter)
             End Get
