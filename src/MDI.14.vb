@@ -45,8 +45,8 @@ Partial Public Class MDI
                     strFileNameWithExtension = .FileName
                     ' FileName from the dialog is a full path, so the last backslash separates the
                     ' folder from the name.
-                    strFileName = strFileNameWithExtension.Substring(strFileNameWithExtension.LastIndexOf("\") + 1)
-                    strFilePath = strFileNameWithExtension.Substring(0, strFileNameWithExtension.LastIndexOf("\"))
+                    strFileName = strFileNameWithExtension.Substring(strFileNameWithExtension.LastIndexOfAny("\/".ToCharArray) + 1)
+                    strFilePath = strFileNameWithExtension.Substring(0, strFileNameWithExtension.LastIndexOfAny("\/".ToCharArray))
                     ' This takes the last four characters of the name, which covers a dot plus a
                     ' three-letter extension. A name shorter than four characters throws here and
                     ' ends up in the Catch below.

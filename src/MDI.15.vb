@@ -278,6 +278,31 @@ Partial Public Class MDI
             MessageBox.Show(ex.TargetSite.Name + ": " + ex.Message + Environment.NewLine + ex.StackTrace, g_strRuntimeErrormsg)
         End Try
     End Sub
+    ''' <summary>
+    ''' Opens, or brings forward, the editor of the parameter clicked in a tree. Group nodes open
+    ''' nothing (OpenParameterForm skips them).
+    ''' </summary>
+    Private Sub Tree_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles treCtlParams.Click, treAdjParams.Click, treBTTParams.Click, treVTTParams.Click
+        Try
+            If m_blnLoading OrElse IsNothing(m_objSimulation) Then Exit Sub
+            If TypeOf e Is MouseEventArgs AndAlso DirectCast(e, MouseEventArgs).Button = MouseButtons.Right Then Exit Sub
+            Dim tree As TreeView = CType(sender, TreeView)
+            ' SelectedNode is still the previous node during Click, so take the node under the mouse.
+            Dim tn As TreeNode = tree.GetNodeAt(tree.PointToClient(Control.MousePosition))
+            If IsNothing(tn) OrElse tn.Text = "" Then Exit Sub
+            tree.SelectedNode = tn
+            Dim colParams As ParameterCollection
+            Select Case tree.Name
+                Case treCtlParams.Name : colParams = m_objSimulation.ControlParameters
+                Case treAdjParams.Name : colParams = m_objSimulation.AdjustmentParameters
+                Case treBTTParams.Name : colParams = m_objSimulation.BaseTaxTransferParameters
+                Case Else : colParams = m_objSimulation.VariantTaxTransferParameters
+            End Select
+            OpenParameterForm(tn, colParams, New Point(-1, -1), New Size)
+        Catch ex As System.Exception
+            MessageBox.Show(ex.TargetSite.Name + ": " + ex.Message + Environment.NewLine + ex.StackTrace, g_strRuntimeErrormsg)
+        End Try
+    End Sub
     Private Sub CallUpgradeWizard(Optional ByVal FileName As String = "", Optional ByVal PathName As String = "", Optional ByVal IsClassicSimulation As Boolean = False)
         Try
             Dim ofmupdate As New UpgradeInterface

@@ -291,7 +291,7 @@ Partial Public Class MDI
                 ' The new name is the file part before its first dot. For example,
                 ' "C:\Sims\run2.cpr" gives "run2", "run.v2.cpr" gives "run", and the directory is
                 ' "C:\Sims".
-                strNewName = strSimFileName.Substring(strSimFileName.LastIndexOf("\") + 1)
+                strNewName = strSimFileName.Substring(strSimFileName.LastIndexOfAny("\/".ToCharArray) + 1)
 
                 strNewName = strNewName.Split(".".ToCharArray)(0)
                 ' The file names written below and in SaveSimulation are built from .Name, not
@@ -299,7 +299,7 @@ Partial Public Class MDI
                 SetCurrentSimulation(strNewName)
 
                 'strip the directory from the filename
-                strDir = strSimFileName.Substring(0, strSimFileName.LastIndexOf("\"))
+                strDir = strSimFileName.Substring(0, strSimFileName.LastIndexOfAny("\/".ToCharArray))
 
                 'change load source parameters in the control parameter collection
                 With Me.m_objSimulation
@@ -513,10 +513,10 @@ Partial Public Class MDI
                 strDataFile = Me.frmSaveSimAsFileDialog.FileName
 
                 'get the short data file name (starting after the last \)...
-                strShortDataFileName = strDataFile.Substring(strDataFile.LastIndexOf("\") + 1)
+                strShortDataFileName = strDataFile.Substring(strDataFile.LastIndexOfAny("\/".ToCharArray) + 1)
 
                 'get the short data file path (ending at name of directory the data file is in)...
-                strShortDataFilePath = strDataFile.Substring(0, strDataFile.LastIndexOf("\"))
+                strShortDataFilePath = strDataFile.Substring(0, strDataFile.LastIndexOfAny("\/".ToCharArray))
 
                 'refresh any open parameter editor forms
                 RefreshOpenParameterEditors()
