@@ -2109,13 +2109,13 @@ Public Class SPSMUPG
                                     ' test its value and type 
                                     ' if this is OUTTBL, don't overwrite user input
                                     If tmpstr = "OUTTBL" Then objNewParameter.Value = "" & Converter.m_SimToConvert.Name & ".tbl"
-                                    If tmpstr = "INPAPR" Or tmpstr = "OUTPAPR" Then
+                                    If tmpstr = "INPAPR" Or tmpstr = "OUTAPR" Then
                                         If objNewParameter.Value.Trim <> "" Then objNewParameter.Value = "" & Converter.m_SimToConvert.Name & ".apr"
                                     End If
                                     If tmpstr = "INPVARMPR" Or tmpstr = "OUTVARMPR" Then
                                         If objNewParameter.Value.Trim <> "" Then objNewParameter.Value = "" & Converter.m_SimToConvert.Name & "_V.mpr"
                                     End If
-                                    If tmpstr = "INPBASMPR" Or tmpstr = "OUTPBASMPR" Then
+                                    If tmpstr = "INPBASMPR" Or tmpstr = "OUTBASMPR" Then
                                         If objNewParameter.Value.Trim <> "" Then objNewParameter.Value = "" & Converter.m_SimToConvert.Name & "_B.mpr"
                                     End If
                                     If tmpstr = "OUTCPR" Then
