@@ -9,7 +9,7 @@ BIN="$ROOT/src/bin/Debug/net48"
 if [ ! -f "$BIN/VisualSPSM.exe" ] || [ -n "$(find src -newer "$BIN/VisualSPSM.exe" -type f ! -path '*/bin/*' ! -path '*/obj/*' | head -1)" ]; then
   dotnet build src -v q -nologo
 fi
-if [ -f stubs/StandIns/StandIns.vbproj ] && [ ! -f stubs/StandIns/bin/StandIns.exe ]; then
+if [ ! -f stubs/StandIns/bin/StandIns.exe ] || [ -n "$(find stubs/StandIns -maxdepth 1 -newer stubs/StandIns/bin/StandIns.exe -type f | head -1)" ]; then
   dotnet build stubs/StandIns -v q -nologo
 fi
 sed -i -e "s#key=\"SPSDPath\" value=\"[^\"]*\"#key=\"SPSDPath\" value=\"$ROOT/stubs/SPSD\"#" \

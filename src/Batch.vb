@@ -115,8 +115,8 @@ Public Class Batch
                     ' For "C:\sims\base.cpr" this gives "C:\sims", and the next line gives
                     ' "base.cpr". A path with no backslash throws here and is reported by the
                     ' Catch.
-                    Dim strDirectory As String = m_strSimulation.Substring(0, m_strSimulation.LastIndexOf("\"))
-                    Dim strSimulationName As String = m_strSimulation.Substring(m_strSimulation.LastIndexOf("\") + 1, m_strSimulation.Length - m_strSimulation.LastIndexOf("\") - 1)
+                    Dim strDirectory As String = m_strSimulation.Substring(0, m_strSimulation.LastIndexOfAny("\/".ToCharArray))
+                    Dim strSimulationName As String = m_strSimulation.Substring(m_strSimulation.LastIndexOfAny("\/".ToCharArray) + 1, m_strSimulation.Length - m_strSimulation.LastIndexOfAny("\/".ToCharArray) - 1)
                     Dim strEnglishDescription As String
                     Dim strFrenchDescription As String
                     ' Only the description for the current language is read. The other one stays
@@ -257,7 +257,7 @@ Public Class Batch
                     Dim sss As StreamWriter
                     Dim strSimulationPath As String
                     Dim strSimulationNamePath As String
-                    Dim strSimulationNameNoExt As String = strSavePath.Substring(strSavePath.LastIndexOf("\") + 1)
+                    Dim strSimulationNameNoExt As String = strSavePath.Substring(strSavePath.LastIndexOfAny("\/".ToCharArray) + 1)
                     Dim strExportExe As String = "import.exe"
                     strSimulationNameNoExt = strSimulationNameNoExt.Split(New Char() {CType(".", Char)})(0)
 
@@ -282,7 +282,7 @@ Public Class Batch
                         ' export table below.
                         strSimulationNamePath = strSimulationPath.Substring(0, strSimulationPath.LastIndexOf("."))
                         'get path without filename
-                        strSimulationPath = strSimulationPath.Substring(0, strSimulationPath.LastIndexOf("\"))
+                        strSimulationPath = strSimulationPath.Substring(0, strSimulationPath.LastIndexOfAny("\/".ToCharArray))
                         ' Each job runs with its simulation's folder as the current directory.
                         sss.WriteLine("cd " & strSimulationPath)
 
@@ -292,7 +292,7 @@ Public Class Batch
                         If CType(row.Item("ExportFlag"), Boolean) Then
                             ' For "C:\sims\base.cpr" this appends a line running import.exe with
                             ' C:\sims\base.tbl and base, right after that job's run line.
-                            strBatchFile &= Environment.NewLine & """" & g_strSPSMWin32Path & "\" & strExportExe & """" & " " & strSimulationNamePath & ".tbl " & strSimulationNamePath.Substring(strSimulationNamePath.LastIndexOf("\") + 1)
+                            strBatchFile &= Environment.NewLine & """" & g_strSPSMWin32Path & "\" & strExportExe & """" & " " & strSimulationNamePath & ".tbl " & strSimulationNamePath.Substring(strSimulationNamePath.LastIndexOfAny("\/".ToCharArray) + 1)
                         End If
                         sss.WriteLine(strBatchFile)
                     Next
@@ -318,7 +318,9 @@ Public Class Batch
             If SaveBatch() Then
                 Dim myProcess As System.Diagnostics.Process
                 myProcess = New System.Diagnostics.Process
-                myProcess.StartInfo.FileName = m_strLastBatchSaved
+                ' The command shell runs the .bat, as shell-executing a .bat does on Windows.
+                myProcess.StartInfo.FileName = "CMD.EXE"
+                myProcess.StartInfo.Arguments = "/C """ & m_strLastBatchSaved & """"
                 ' Shell execution lets Windows run the .bat through its file association. Output
                 ' cannot be redirected in this mode.
                 myProcess.StartInfo.UseShellExecute = True

@@ -63,7 +63,7 @@ Public Class Export
                 Dim i As Integer
                 m_blnAllowTextChange = True
                 Dim strFile As String = OpenFileDialog1.FileName 'assign selected file to new name
-                i = strFile.LastIndexOf("\") + 1
+                i = strFile.LastIndexOfAny("\/".ToCharArray) + 1
                 txtTableFile.Text = strFile
                 ' From "C:\Sims\base.tbl" the index points past the last backslash, giving "base".
                 ' Replace removes every ".tbl", not only the ending. With no backslash, i is 0 and
@@ -166,10 +166,10 @@ Public Class Export
                 strTableFileName = " " + """" + strTableFileName + """"
 
                 Dim p As New Process()
-                p.StartInfo.FileName = """" & SPSM.g_strSPSMWin32Path & "\" & strFilePrefix & """"
+                p.StartInfo.FileName = SPSM.g_strSPSMWin32Path & "\" & strFilePrefix.Trim
                 ' Flags come before the paths. Each flag carries its own spaces, and an unchecked
                 ' flag adds nothing.
-                p.StartInfo.Arguments = strRetainBars + strRetainFormat + strFrenchSep + strIRT + strTableFileName + strOutFolder + "\" + strTableStem
+                p.StartInfo.Arguments = strRetainBars + strRetainFormat + strFrenchSep + strIRT + strTableFileName + strOutFolder + "\" + strTableStem + """"
                 ' With shell execute, output cannot be redirected, and the hidden window style
                 ' applies instead of CreateNoWindow.
                 p.StartInfo.UseShellExecute = True

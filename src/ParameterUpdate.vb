@@ -153,7 +153,9 @@ Public Class ParameterUpdate
         Try
             If SaveBatch() = True Then
                 prcBatch = New Process
-                prcBatch.StartInfo.FileName = m_strLastBatchSaved
+                ' The command shell runs the .bat, as shell-executing a .bat does on Windows.
+                prcBatch.StartInfo.FileName = "CMD.EXE"
+                prcBatch.StartInfo.Arguments = "/C """ & m_strLastBatchSaved & """"
                 ' Shell execute lets a .bat path be started directly. Start does not wait, so the
                 ' message below follows the launch, not the finish.
                 prcBatch.StartInfo.UseShellExecute = True

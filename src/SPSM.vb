@@ -259,9 +259,10 @@ Partial Friend Module SPSM
     Friend g_regexFilenameFormatNoExt2 As New Regex("^[a-zA-Z0-9_]+$")
     ''' <summary>
     ''' This needs a drive letter and at least one folder. "C:\My Data\run1" matches. "C:\" and
-    ''' paths with a trailing backslash do not.
+    ''' paths with a trailing backslash do not. An absolute path of this system, like
+    ''' "/home/u/sims\CSV", matches too; relative paths do not.
     ''' </summary>
-    Friend g_regexDirectoryFormat As New Regex("^([a-zA-Z]:)(\\(\w[\w ]*))+$")
+    Friend g_regexDirectoryFormat As New Regex("^(([a-zA-Z]:)(\\(\w[\w ]*))+|(/(\w[\w .-]*))([\\/](\w[\w .-]*))*)$")
     ''' <summary>
     ''' Digits may be followed by a single A or U. "12A" and "7" match, "12a" does not.
     ''' </summary>

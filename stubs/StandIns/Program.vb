@@ -1,6 +1,8 @@
 ' Stand-ins for the model executable and its tools, which cannot be had here. The first argument says which tool:
 '   model     the microsimulation model (called as SPSM.EXE / spsm.exe by the wrappers in stubs/SPSM/win32)
 '   compparm  the parameter file comparison tool (compparm.exe)
+'   pupdate   the parameter file update tool (pupdate.exe)
+'   import    the table export tool (import.exe)
 Option Strict On
 Option Explicit On
 
@@ -14,7 +16,7 @@ Public Module Program
 
     Public Function Main(ByVal args() As String) As Integer
         If args.Length = 0 Then
-            Console.Error.WriteLine("usage: StandIns.exe model|compparm <arguments>")
+            Console.Error.WriteLine("usage: StandIns.exe model|compparm|pupdate|import <arguments>")
             Return 2
         End If
         Dim toolArgs(args.Length - 2) As String
@@ -24,6 +26,10 @@ Public Module Program
                 Return Model.Run(toolArgs)
             Case "compparm"
                 Return Compparm.Run(toolArgs)
+            Case "pupdate"
+                Return Pupdate.Run(toolArgs)
+            Case "import"
+                Return Import.Run(toolArgs)
             Case Else
                 Console.Error.WriteLine("unknown tool: " & args(0))
                 Return 2

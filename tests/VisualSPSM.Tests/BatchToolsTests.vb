@@ -1,0 +1,106 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+' Tools > Batch, Tools > Update parameter files and Tools > Export, with the model, pupdate and import stand-ins.
+Public Class BatchToolsTests
+
+    Private ReadOnly m_colMessages As New List(Of String)
+
+    Public Sub New()
+        TestEnvironment.Prepare()
+    End Sub
+
+    ' The tools start their programs without waiting: wait until every file exists.
+    Private Sub WaitForFiles(ByVal ParamArray strFiles() As String)
+        Dim dtmEnd As Date = Now.AddSeconds(90)
+        While Now < dtmEnd AndAlso Not strFiles.All(Function(f) File.Exists(f))
+            Application.DoEvents()
+            Threading.Thread.Sleep(200)
+        End While
+        For Each strFile As String In strFiles
+            Assert.True(File.Exists(strFile), strFile)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BatchRunsTwoSavedSimulationsAndExportsOne()
+        Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
+        Dim strDir1 As String = TestEnvironment.NewTemporaryFolder()
+        Dim strDir2 As String = TestEnvironment.NewTemporaryFolder()
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileSaveSimulationAs.PerformClick(), m_colMessages, Path.Combine(strDir1, "sim1.cpr"))
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileSaveSimulationAs.PerformClick(), m_colMessages, Path.Combine(strDir2, "sim2.cpr"))
+        Assert.Empty(m_colMessages)
+
+        Dim frmBatch As New Batch(frmMain.m_objSimulation)
+        frmBatch.Show()
+        TestEnvironment.AnswerModals(Sub() frmBatch.btnBrowse.PerformClick(), m_colMessages, Path.Combine(strDir1, "sim1.cpr"))
+        frmBatch.btnAdd.PerformClick()
+        TestEnvironment.AnswerModals(Sub() frmBatch.btnBrowse.PerformClick(), m_colMessages, Path.Combine(strDir2, "sim2.cpr"))
+        frmBatch.btnAdd.PerformClick()
+        Dim dtBatches As DataTable = CType(frmBatch.grdBatches.DataSource, DataView).Table
+        Assert.Equal(2, dtBatches.Rows.Count)
+        Assert.StartsWith("sim1.cpr - ", CStr(dtBatches.Rows(0)("Job")))
+        dtBatches.Rows(1)("ExportFlag") = True
+        TestEnvironment.AnswerModals(Sub() frmBatch.btnExecute.PerformClick(), m_colMessages, Path.Combine(strDir1, "runs.bat"))
+        Assert.Empty(m_colMessages)
+
+        WaitForFiles(Path.Combine(strDir1, "sim1.log"), Path.Combine(strDir1, "sim1.tbl"),
+                     Path.Combine(strDir2, "sim2.log"), Path.Combine(strDir2, "sim2.tbl"), Path.Combine(strDir2, "sim2_0.csv"))
+        Assert.Empty(Directory.GetFiles(strDir1, "*.csv"))
+        frmBatch.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UpdateWritesTheGrownFileAndRefusesAMissingOutputName()
+        g_strSimulationDirectory = TestEnvironment.NewTemporaryFolder()
+        Dim frmUpdate As New ParameterUpdate
+        frmUpdate.Show()
+        TestEnvironment.AnswerModals(Sub() frmUpdate.btnBrowse1.PerformClick(), m_colMessages, Path.Combine(TestEnvironment.SPSDFolder, "ba05.apr"))
+        Dim dtFactors As DataTable = CType(frmUpdate.grdFactors.DataSource, DataView).Table
+        Assert.Equal("CPI", CStr(dtFactors.Rows(0)("Update")))
+        Assert.True(CBool(dtFactors.Rows(0)("Modify")))
+
+        TestEnvironment.AnswerModals(Sub() frmUpdate.btnSave.PerformClick(), m_colMessages)
+        Assert.Equal({g_strGLS_MISSING_INPUT}, m_colMessages)
+
+        m_colMessages.Clear()
+        frmUpdate.txtOutputFile.Text = "grown"
+        TestEnvironment.AnswerModals(Sub() frmUpdate.btnExecute.PerformClick(), m_colMessages, Path.Combine(g_strSimulationDirectory, "grow.bat"))
+        Assert.Equal({g_strPUP_UPDATE_COMPLETE}, m_colMessages)
+        Dim strGrown As String = Path.Combine(g_strSimulationDirectory, "grown.apr")
+        WaitForFiles(strGrown)
+        Dim dtmEnd As Date = Now.AddSeconds(10)
+        While Now < dtmEnd AndAlso Not File.ReadAllText(strGrown).Contains("GROWTH")
+            Threading.Thread.Sleep(200)
+        End While
+        Assert.Contains(File.ReadAllLines(strGrown), Function(l) l.StartsWith("GROWTH") AndAlso l.Contains(" 1.020 "))
+        frmUpdate.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesOneCsvATableAndRefusesABadStem()
+        g_strSimulationDirectory = TestEnvironment.NewTemporaryFolder()
+        Dim strTable As String = Path.Combine(g_strSimulationDirectory, "run1.tbl")
+        File.Copy(Path.Combine(TestEnvironment.DataFolder, "sample.tbl"), strTable)
+
+        Dim frmExport As New Export(New SPSM.Simulation("", ""))
+        frmExport.Show()
+        TestEnvironment.AnswerModals(Sub() frmExport.btnBrowse.PerformClick(), m_colMessages, strTable)
+        Assert.Equal("run1", frmExport.txtStem.Text)
+        frmExport.txtStem.Text = "run 1"
+        TestEnvironment.AnswerModals(Sub() frmExport.btnExport.PerformClick(), m_colMessages)
+        Assert.Equal({g_strEXP_INVALID_STEMNAME}, m_colMessages)
+
+        m_colMessages.Clear()
+        frmExport.txtStem.Text = "run1"
+        frmExport.chkFrenchSep.Checked = True
+        TestEnvironment.AnswerModals(Sub() frmExport.btnExport.PerformClick(), m_colMessages)
+        Assert.Equal({g_strEXP_EXPORT_COMPLETE}, m_colMessages)
+        Dim strFolder As String = Path.Combine(g_strSimulationDirectory, "CSV")
+        WaitForFiles(Path.Combine(strFolder, "run1_0.csv"), Path.Combine(strFolder, "run1_1U.csv"), Path.Combine(strFolder, "run1_D.csv"))
+        Threading.Thread.Sleep(500)
+        Assert.Contains("Count;10;12", File.ReadAllLines(Path.Combine(strFolder, "run1_0.csv")))
+    End Sub
+
+End Class
