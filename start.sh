@@ -14,7 +14,7 @@ if [ ! -f stubs/StandIns/bin/StandIns.exe ] || [ -n "$(find stubs/StandIns -maxd
 fi
 sed -i -e "s#key=\"SPSDPath\" value=\"[^\"]*\"#key=\"SPSDPath\" value=\"$ROOT/stubs/SPSD\"#" \
        -e "s#key=\"SPSMPath\" value=\"[^\"]*\"#key=\"SPSMPath\" value=\"$ROOT/stubs/SPSM\"#" "$BIN/VisualSPSM.exe.config"
-export PATH="$ROOT/stubs/bin:$PATH" MONO_IOMAP=all
+export PATH="$ROOT/stubs/bin:$PATH" MONO_IOMAP=all SPSD="$ROOT/stubs/SPSD" SPSM="$ROOT/stubs/SPSM"
 cd "$BIN"
 if [ -z "$DISPLAY" ]; then exec xvfb-run -a mono VisualSPSM.exe "$@"; fi
 exec mono VisualSPSM.exe "$@"

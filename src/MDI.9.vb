@@ -613,7 +613,7 @@ Partial Public Class MDI
                     ' The validator output goes next to the chosen name with its last character
                     ' replaced by "d", e.g. "plan_B.mpr" gives "plan_B.mpd" and "run.cpr" gives
                     ' "run.cpd". CreateText overwrites any earlier file of that name.
-                    strPath = strShortDataFileName.Remove(strShortDataFileName.Length - 1, 1) & "d"
+                    strPath = strShortDataFilePath & "\" & strShortDataFileName.Remove(strShortDataFileName.Length - 1, 1) & "d"
 
                     stmOutputFileWriter = System.IO.File.CreateText(strPath)
                     stmOutputFileWriter.WriteLine(strOutput)

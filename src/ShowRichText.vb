@@ -73,13 +73,13 @@ Friend Class ShowRichText
 
     Private Sub HighlightLines(ByVal regexLine As Regex, ByVal clrLine As Color)
         If IsNothing(regexLine) Then Exit Sub
-        Dim intStart As Integer = 0
+        Dim intLine As Integer = 0
         For Each strLine As String In rtbRichText.Lines
             If regexLine.IsMatch(strLine) Then
-                rtbRichText.Select(intStart, strLine.Length)
+                rtbRichText.Select(rtbRichText.GetFirstCharIndexFromLine(intLine), strLine.Length)
                 rtbRichText.SelectionColor = clrLine
             End If
-            intStart += strLine.Length + 1
+            intLine += 1
         Next
         rtbRichText.Select(0, 0)
     End Sub

@@ -165,6 +165,10 @@ Partial Public Class ShowTable
             ' Sizing must follow the mapping above, because it reads this column's style.
             SizeColumnToFitContent(i)
         Next
+        ' Mono binds the column styles to the data only when the data source is set: set it again.
+        Dim objDataSource As Object = grdTable.DataSource
+        grdTable.DataSource = Nothing
+        grdTable.DataSource = objDataSource
 
         Me.Icon = GetEmbeddedIcon(g_strOutputTableIcon)
 
@@ -241,6 +245,9 @@ Partial Public Class ShowTable
                 End If
                 SizeColumnToFitContent(i)
             Next
+            ' As in ShowTable_Load: bind the new column styles.
+            grdTable.DataSource = Nothing
+            grdTable.DataSource = dt
 
         Catch exc As Exception
             MessageBox.Show(exc.TargetSite.Name + ": " + exc.Message + Environment.NewLine + exc.StackTrace, "g_strruntimeerrormsg", MessageBoxButtons.OK)
