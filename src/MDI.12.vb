@@ -261,11 +261,11 @@ Partial Class MDI
             m_objHelpWindow.StartInfo.UseShellExecute = True
             m_objHelpWindow.StartInfo.RedirectStandardOutput = False
             If KeyWord = "" Then
-                Process.Start("winhlp32.exe", SPSM.g_strSPSMPath & "\" & strFile)
+                Process.Start("winhlp32.exe", """" & SPSM.g_strSPSMPath & "\" & strFile & """")
             Else
                 ' "-k keyword" makes WinHelp open at that keyword's index entry instead of the
                 ' contents page.
-                Process.Start("winhlp32.exe", "-k " & KeyWord & " " & SPSM.g_strSPSMPath & "\" & strFile)
+                Process.Start("winhlp32.exe", "-k " & KeyWord & " """ & SPSM.g_strSPSMPath & "\" & strFile & """")
             End If
         Catch excExcept As Exception
             MessageBox.Show(excExcept.TargetSite.Name & ": " & excExcept.Message & System.Environment.NewLine & excExcept.StackTrace, SPSM.g_strRuntimeErrormsg)

@@ -480,6 +480,7 @@ Partial Public Class MDI
 
                         mnuFileLoadState.Enabled = True
                         mnuFileSaveState.Enabled = True
+                        mnuFilePrint.Enabled = True
 
                         mnuViewControlParameters.Enabled = True
                         mnuViewAdjustmentParameters.Enabled = True

@@ -155,6 +155,7 @@ Partial Friend Module SPSM
 
     Friend g_strCompparmExecutable As String = "compparm.exe"
     Friend g_strPupdateExecutable As String = "pupdate.exe"
+    Friend g_strGoalSeekerExecutable As String = "goalseek.exe"
     Friend g_strMDI_CURRENT_EXECUTABLE As String = "SPSM.EXE"
 
     Friend g_strPED_INVALID_FLAG As String

@@ -3,6 +3,7 @@
 '   compparm  the parameter file comparison tool (compparm.exe)
 '   pupdate   the parameter file update tool (pupdate.exe)
 '   import    the table export tool (import.exe)
+'   goalseek  the goal seeker (goalseek.exe)
 Option Strict On
 Option Explicit On
 
@@ -30,6 +31,8 @@ Public Module Program
                 Return Pupdate.Run(toolArgs)
             Case "import"
                 Return Import.Run(toolArgs)
+            Case "goalseek"
+                Return GoalSeek.Run(toolArgs)
             Case Else
                 Console.Error.WriteLine("unknown tool: " & args(0))
                 Return 2

@@ -1,0 +1,197 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+' The main window's search box, menus, toolbar and tables tree, used as a user does after New simulation.
+Public Class MainWindowHandlersTests
+    Implements IDisposable
+
+    Private ReadOnly m_colMessages As New List(Of String)
+    Private ReadOnly m_frmMain As MDI
+
+    ' The window is shown (its splash answered), then New simulation is made through the toolbar.
+    Public Sub New()
+        TestEnvironment.Prepare()
+        g_strSimulationDirectory = TestEnvironment.NewTemporaryFolder()
+        g_frmMDI = New MDI
+        m_frmMain = g_frmMDI
+        TestEnvironment.AnswerModals(Sub() m_frmMain.Show(), m_colMessages)
+        TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.tbrToolBar, "OnButtonClick", New ToolBarButtonClickEventArgs(m_frmMain.tbrNew)), m_colMessages, "",
+                                     Sub(frm) CType(frm, NewSimulation).btnOK.PerformClick())
+        m_colMessages.Clear()
+    End Sub
+
+    ' The windows are disposed, not closed: closing would validate the editors.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frmChild As Form In m_frmMain.MdiChildren
+            frmChild.Dispose()
+        Next
+        m_frmMain.Dispose()
+    End Sub
+
+    ' Raises a control's event as the control itself does, through its protected On<Event> method.
+    Private Shared Sub Raise(ByVal objTarget As Object, ByVal strMethod As String, ByVal e As EventArgs)
+        objTarget.GetType.GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objTarget, {e})
+    End Sub
+
+    Private Function OpenEditors() As List(Of ParameterEditor)
+        Return m_frmMain.MdiChildren.OfType(Of ParameterEditor).ToList
+    End Function
+
+    Private Function OpenTableWindow(ByVal strKey As String) As ShowTable
+        Return m_frmMain.MdiChildren.OfType(Of ShowTable).FirstOrDefault(Function(frm) frm.lblTableKey.Text = strKey)
+    End Function
+
+    ' The tables of the test data file, as a run leaves them in the simulation folder.
+    Private Sub LoadSampleTables()
+        File.Copy(Path.Combine(TestEnvironment.DataFolder, "sample.tbl"), Path.Combine(g_strSimulationDirectory, "sample.tbl"))
+        m_frmMain.LoadTableInfo("sample")
+        m_frmMain.tabParameters.SelectedTab = m_frmMain.tabTables
+    End Sub
+
+    Private Sub ClickNode(ByVal tn As TreeNode)
+        Dim rctNode As Drawing.Rectangle = tn.Bounds
+        Raise(m_frmMain.treTables, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tn, MouseButtons.Left, 1, rctNode.X + 2, rctNode.Y + 2))
+    End Sub
+
+    <Fact>
+    Public Sub SearchBoxCompletesANameAndEditOpensItOrAsksForAParameter()
+        m_frmMain.cboAllParameters.Text = "phasei"
+        Raise(m_frmMain.cboAllParameters, "OnKeyUp", New KeyEventArgs(Keys.I))
+        Assert.Equal("PHASEINC", m_frmMain.cboAllParameters.Text.ToUpper)
+        m_frmMain.btnAllEdit.PerformClick()
+        Assert.Equal("PHASEINC", OpenEditors.Single.lblParamName.Text)
+
+        m_frmMain.cboAllParameters.Text = "NOSUCHNAME"
+        TestEnvironment.AnswerModals(Sub() m_frmMain.btnAllEdit.PerformClick(), m_colMessages)
+        Assert.Equal({g_strMDI_MUST_SELECT_PARAMETER}, m_colMessages)
+        Assert.Single(OpenEditors)
+    End Sub
+
+    <Fact>
+    Public Sub F2MenuItemFocusesTheSearchBox()
+        m_frmMain.treCtlParams.Focus()
+        m_frmMain.mnuF2.PerformClick()
+        Application.DoEvents()
+        Assert.Same(m_frmMain.cboAllParameters, m_frmMain.ActiveControl)
+    End Sub
+
+    <Fact>
+    Public Sub SavedStateIsLoadedBackThroughTheDialog()
+        m_frmMain.m_objSimulation.Name = "state"
+        LoadSampleTables()
+        m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "PHASEINC")
+        OpenEditors.Single.Location = New Drawing.Point(40, 30)
+        m_frmMain.OpenTableForm("1U", New Drawing.Point(60, 50))
+        TestEnvironment.AnswerModals(Sub() m_frmMain.mnuFileSaveState.PerformClick(), m_colMessages)
+        TestEnvironment.AnswerModals(Sub()
+                                         m_frmMain.mnuWindowCloseAllEditWindows.PerformClick()
+                                         m_frmMain.mnuWindowCloseAllOutputWindows.PerformClick()
+                                     End Sub, m_colMessages)
+        Assert.Empty(m_frmMain.MdiChildren)
+        m_colMessages.Clear()
+
+        TestEnvironment.AnswerModals(Sub() m_frmMain.mnuFileLoadState.PerformClick(), m_colMessages, Path.Combine(g_strSimulationDirectory, "state.sta"))
+        Assert.Empty(m_colMessages)
+        Assert.Equal(New Drawing.Point(40, 30), OpenEditors.Single.Location)
+        Assert.Equal(New Drawing.Point(60, 50), OpenTableWindow("1U").Location)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheVersions()
+        Dim strVersion As String = ""
+        TestEnvironment.AnswerModals(Sub() m_frmMain.mnuHelpAbout.PerformClick(), m_colMessages, "",
+                                     Sub(frm)
+                                         Dim frmAbout As SplashTest = CType(frm, SplashTest)
+                                         strVersion = frmAbout.lblSPSDMVersion.Text
+                                         frmAbout.Close()
+                                     End Sub)
+        Assert.Equal(g_strSPSMVersion, strVersion)
+    End Sub
+
+    <Fact>
+    Public Sub ReleaseNotesOpenInAViewerOrAMessageSaysTheyAreMissing()
+        m_frmMain.mnuHelpReleaseNotes.PerformClick()
+        Dim frmView As ShowRichText = m_frmMain.MdiChildren.OfType(Of ShowRichText).Single
+        Assert.EndsWith("ReleaseNotes_en.rtf", frmView.Text)
+        Assert.Contains("release notes", frmView.rtbRichText.Text)
+        Assert.DoesNotContain("\rtf", frmView.rtbRichText.Text)
+
+        g_strInterfaceLanguage = "xx"
+        Try
+            TestEnvironment.AnswerModals(Sub() m_frmMain.mnuHelpReleaseNotes.PerformClick(), m_colMessages)
+        Finally
+            g_strInterfaceLanguage = "en"
+        End Try
+        Assert.StartsWith(g_strGEN_INVALID_FILEPATHNAME, m_colMessages.Single)
+    End Sub
+
+    <Fact>
+    Public Sub WindowMenuValidatesTheOpenEditors()
+        m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "PHASEINC")
+        OpenEditors.Single.txtNewValue.Text = "12a"
+        TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.mnuWindow, "OnPopup", EventArgs.Empty), m_colMessages)
+        Assert.NotEmpty(m_colMessages)
+        Assert.Equal("30000", m_frmMain.m_objSimulation.BaseTaxTransferParameters("PHASEINC").Value.Trim)
+    End Sub
+
+    ' New (made in the constructor), Help and the editor's Help reach the help viewer stand-in with the file and keyword.
+    <Fact>
+    Public Sub ToolbarButtonsDoWhatTheirMenuItemsDo()
+        Assert.True(m_frmMain.treBTTParams.Nodes(0).Nodes.Count > 0)
+        Dim strLog As String = Path.Combine(g_strSimulationDirectory, "winhlp32.log")
+        Dim colViewersBefore As List(Of Integer) = Process.GetProcessesByName("winhlp32").Select(Function(p) p.Id).ToList
+        Environment.SetEnvironmentVariable("WINHLP32_LOG", strLog)
+        Try
+            TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.tbrToolBar, "OnButtonClick", New ToolBarButtonClickEventArgs(m_frmMain.tbrHelp)), m_colMessages)
+            TestEnvironment.AnswerModals(Sub() m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "PHASEINC"), m_colMessages)
+            TestEnvironment.AnswerModals(Sub() OpenEditors.Single.ParameterHelp(), m_colMessages)
+            Dim dteEnd As Date = Now.AddSeconds(10)
+            While (Not File.Exists(strLog) OrElse File.ReadAllLines(strLog).Length < 2) AndAlso Now < dteEnd
+                Threading.Thread.Sleep(100)
+            End While
+        Finally
+            Environment.SetEnvironmentVariable("WINHLP32_LOG", Nothing)
+            For Each objViewer As Process In Process.GetProcessesByName("winhlp32")
+                If Not colViewersBefore.Contains(objViewer.Id) Then objViewer.Kill()
+            Next
+        End Try
+        Dim strLines() As String = File.ReadAllLines(strLog)
+        Assert.Matches("^file=.*spsmE\.hlp keyword=$", strLines(0))
+        Assert.Matches("^file=.*spsmE\.hlp keyword=PHASEINC$", strLines(1))
+        Assert.Empty(m_colMessages)
+    End Sub
+
+    <Fact>
+    Public Sub ClickOnATableNodeOpensTheTableAndGroupNodesNothing()
+        LoadSampleTables()
+        Dim tnRoot As TreeNode = m_frmMain.treTables.Nodes(0)
+        ClickNode(tnRoot.Nodes(1))
+        Assert.Empty(m_frmMain.MdiChildren)
+        ClickNode(tnRoot.Nodes(1).Nodes(0))
+        Assert.NotNull(OpenTableWindow("1U"))
+        ClickNode(tnRoot.Nodes(0).Nodes(0).Nodes(0))
+        Assert.NotNull(OpenTableWindow("0"))
+    End Sub
+
+    ' The printer is whatever the machine has (CUPS with its PDF printer here); the printed text is the window's.
+    <Fact>
+    Public Sub PrintPrintsTheActiveTableOrLog()
+        LoadSampleTables()
+        Dim frmTable As ShowTable = CType(m_frmMain.OpenTableForm("1U", New Drawing.Point(-1, -1)), ShowTable)
+        Dim strText As String = CStr(GetType(MDI).GetMethod("TableText", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_frmMain, {frmTable}))
+        Assert.Contains("User table", strText)
+        Assert.Matches("(?m)^A +1\r$", strText)
+        TestEnvironment.AnswerModals(Sub() m_frmMain.mnuFilePrint.PerformClick(), m_colMessages)
+
+        File.WriteAllText(Path.Combine(g_strSimulationDirectory, "run.log"), "Run completed normally." & vbLf)
+        m_frmMain.OpenViewerFormRichText(g_enuViewerType.Log, Path.Combine(g_strSimulationDirectory, "run.log"), g_strGEN_LOG_VIEWER_TITLE, New Drawing.Point(-1, -1)).Activate()
+        TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.tbrToolBar, "OnButtonClick", New ToolBarButtonClickEventArgs(m_frmMain.tbrPrint)), m_colMessages)
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
+            Assert.Empty(m_colMessages)
+        End If
+    End Sub
+
+End Class
