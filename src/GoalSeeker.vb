@@ -491,18 +491,18 @@ Partial Public Class GoalSeeker
     ''' </summary>
     Private Function BuildGoalSeekerCommand() As String
         Dim strCommand As String
-        strCommand = """" & m_strGoalSeekerExecutable & """ """ & EscapeBatchText(txtSimulation.Text) & """" & _
-            " table=""" & EscapeBatchText(txtTableNumber.Text.Trim.ToUpper) & """" & _
-            " row=""" & EscapeBatchText(txtTableRowNumber.Text.Trim) & """" & _
-            " col=""" & EscapeBatchText(txtTableColumnNumber.Text.Trim) & """" & _
-            " target=""" & EscapeBatchText(txtTargetValue.Text.Trim) & """" & _
-            " tol=""" & EscapeBatchText(txtTolerance.Text.Trim) & """"
+        strCommand = """" & m_strGoalSeekerExecutable & """ """ & ParameterUpdate.EscapeBatchText(txtSimulation.Text) & """" & _
+            " table=""" & ParameterUpdate.EscapeBatchText(txtTableNumber.Text.Trim.ToUpper) & """" & _
+            " row=""" & ParameterUpdate.EscapeBatchText(txtTableRowNumber.Text.Trim) & """" & _
+            " col=""" & ParameterUpdate.EscapeBatchText(txtTableColumnNumber.Text.Trim) & """" & _
+            " target=""" & ParameterUpdate.EscapeBatchText(txtTargetValue.Text.Trim) & """" & _
+            " tol=""" & ParameterUpdate.EscapeBatchText(txtTolerance.Text.Trim) & """"
         If optBinarySearch.Checked Then
-            strCommand &= " method=""binary"" lo=""" & EscapeBatchText(txtLowerLimit.Text.Trim) & """ hi=""" & EscapeBatchText(txtUpperLimit.Text.Trim) & """"
+            strCommand &= " method=""binary"" lo=""" & ParameterUpdate.EscapeBatchText(txtLowerLimit.Text.Trim) & """ hi=""" & ParameterUpdate.EscapeBatchText(txtUpperLimit.Text.Trim) & """"
         Else
             strCommand &= " method=""newton"""
         End If
-        strCommand &= " s1=""" & EscapeBatchText(txtPhase1Sample.Text.Trim) & """ s2=""" & EscapeBatchText(txtPhase2Sample.Text.Trim) & """"
+        strCommand &= " s1=""" & ParameterUpdate.EscapeBatchText(txtPhase1Sample.Text.Trim) & """ s2=""" & ParameterUpdate.EscapeBatchText(txtPhase2Sample.Text.Trim) & """"
         If chkActionSummaryOnly.Checked Then
             strCommand &= " summary=""Y"""
         Else
@@ -514,7 +514,7 @@ Partial Public Class GoalSeeker
             strCommand &= " file=""apr"""
         End If
         For Each strItem As String In lstSelectedParameters.Items
-            strCommand &= " parm=""" & EscapeBatchText(strItem) & """"
+            strCommand &= " parm=""" & ParameterUpdate.EscapeBatchText(strItem) & """"
         Next
         Return strCommand
     End Function
@@ -596,11 +596,4 @@ Partial Public Class GoalSeeker
         End Try
     End Sub
 
-    Private Function EscapeBatchText(ByVal strText As String) As String
-        'prepare text for placement inside a double-quoted batch file argument
-        If strText Is Nothing Then
-            Return ""
-        End If
-        Return strText.Replace(vbCr, "").Replace(vbLf, "").Replace("%", "%%").Replace("""", """""")
-    End Function
 End Class

@@ -267,7 +267,7 @@ Public Class ParameterUpdate
 
     End Function
 
-    Private Function EscapeBatchText(ByVal strText As String) As String
+    Friend Shared Function EscapeBatchText(ByVal strText As String) As String
         'prepare text for placement inside a double-quoted batch file argument
         If strText Is Nothing Then
             Return ""
