@@ -381,6 +381,41 @@ Partial Public Class MDI
     End Sub
 
     Friend Sub UpdateGLASSBOX(ByVal UseGlassBox As Boolean, ByVal NewGlassBoxEXE As String)
+        Try
+            'Set up the appropriate executable now
+            If UseGlassBox AndAlso NewGlassBoxEXE.Trim <> "" Then
+                ' The glass box executable replaces the current one. Its file name
+                ' is upper-cased.
+                g_strMDI_CURRENT_EXECUTABLE_PATH = Path.GetDirectoryName(NewGlassBoxEXE.Trim)
+                g_strMDI_CURRENT_EXECUTABLE = Path.GetFileName(NewGlassBoxEXE.Trim).ToUpper
+            Else
+                g_strMDI_CURRENT_EXECUTABLE_PATH = g_strSPSMWin32Path
+                g_strMDI_CURRENT_EXECUTABLE = "SPSM.EXE"
+            End If
+
+            ' GLASSEXE holds the full path only when the executable lives
+            ' outside the default Win32 folder, and is empty otherwise.
+            If g_strMDI_CURRENT_EXECUTABLE_PATH <> g_strSPSMWin32Path Then
+                SetParameterValue(g_enuParameterCategory.ControlParameter, "GLASSEXE", g_strMDI_CURRENT_EXECUTABLE_PATH & "\" & g_strMDI_CURRENT_EXECUTABLE)
+            Else
+                SetParameterValue(g_enuParameterCategory.ControlParameter, "GLASSEXE", "")
+            End If
+
+            'Display the current executable in the status bar
+            SetStatusBar(g_enuStatusBarPanel.CurrentExecutable, g_strMDI_CURRENT_EXECUTABLE, g_enuMouseCursors.Arrow)
+
+            ' The base and variant trees are rebuilt from the metadata of the executable in use,
+            ' named as LoadMetaData names it. The parameter values are kept.
+            Dim strMetaDataFile As String = g_strMDI_CURRENT_EXECUTABLE_PATH & "\" & g_strMDI_CURRENT_EXECUTABLE.Split(".".ToCharArray)(0) & g_strInterfaceLanguage.ToUpper & ".xml"
+            If File.Exists(strMetaDataFile) Then
+                m_objSimulation.ParameterMetaData.Load(strMetaDataFile)
+            Else
+                MessageBox.Show(g_strGEN_METADATA_FILE_NOT_FOUND, g_strMDI_MESSAGEBOX_TITLE, MessageBoxButtons.OK)
+            End If
+        Catch ex As Exception
+            'Report the error
+            MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & Environment.NewLine & ex.StackTrace, g_strRuntimeErrormsg)
+        End Try
     End Sub
 
     '*****************************************************************************

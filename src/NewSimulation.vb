@@ -259,8 +259,8 @@ Public Class NewSimulation
     End If
 
     If chkGlassBox.Checked = True AndAlso txtGlassBoxLocation.Text.Trim <> "" Then
-      ' The path is stored upper-cased.
-      g_strGlassBoxEXE = txtGlassBoxLocation.Text.Trim.ToUpper
+      ' The path is stored as chosen; the executable name is upper-cased below.
+      g_strGlassBoxEXE = txtGlassBoxLocation.Text.Trim
       g_strMDI_CURRENT_EXECUTABLE_PATH = System.IO.Path.GetDirectoryName(txtGlassBoxLocation.Text.Trim)
       g_strMDI_CURRENT_EXECUTABLE = System.IO.Path.GetFileName(txtGlassBoxLocation.Text.Trim).ToUpper
       g_blnUseGlassBoxEXE = True

@@ -204,7 +204,7 @@ Partial Public Class ParameterCompare
                 strFile2 = " """ & txtFile2.Text & """"
 
                 p = New Process
-                p.StartInfo.FileName = """" & SPSM.g_strSPSMWin32Path & "\" & COMMANDLINE & """"
+                p.StartInfo.FileName = SPSM.g_strSPSMWin32Path & "\" & COMMANDLINE
                 ' strOutFile is still empty at this point, so compparm never gets an output path.
                 ' The include file is written below from the captured console text.
                 p.StartInfo.Arguments = (strInclude & strMaxOutputWidth & strSep & strParameters & strFile1 & strFile2 & strOutFile)

@@ -3,7 +3,9 @@
 ' prints, in parameter-file format, every parameter of <file> whose value differs from the reference file (or is
 ' missing there); this is what the program saves as difference files (.cpd, .apd, _B.mpd, _V.mpd). A leading
 ' $SPSD in a file name is taken from the environment; when the reference cannot be read every parameter is printed.
-' The flags -wN, -sep/!sep, -12/!12, -1/!1, -2/!2 are accepted; the report mode (without -i) is not done here.
+' Without -i it prints a text report of the two files: with -12 the parameters in both files whose values differ,
+' with -1 those only in the first file, with -2 those only in the second; lines are cut at -wN columns (80 when not
+' given) and -sep puts a line of dashes between the parameters (!sep, !12, !1, !2 turn these off).
 Option Strict On
 Option Explicit On
 
@@ -14,24 +16,35 @@ Public Module Compparm
 
     Public Function Run(ByVal args() As String) As Integer
         Dim blnInclude As Boolean = False
+        Dim intWidth As Integer = 80
+        Dim blnSep As Boolean = True
+        Dim bln12 As Boolean = True
+        Dim bln1 As Boolean = False
+        Dim bln2 As Boolean = False
         Dim files As New List(Of String)
         For Each strArg As String In args
             Dim a As String = strArg.Trim()
             If a = "" Then Continue For
             If a = "-i" Then
                 blnInclude = True
+            ElseIf a.StartsWith("-w") AndAlso a.Length > 2 Then
+                Integer.TryParse(a.Substring(2), intWidth)
+            ElseIf a = "-sep" OrElse a = "!sep" Then
+                blnSep = (a = "-sep")
+            ElseIf a = "-12" OrElse a = "!12" Then
+                bln12 = (a = "-12")
+            ElseIf a = "-1" OrElse a = "!1" Then
+                bln1 = (a = "-1")
+            ElseIf a = "-2" OrElse a = "!2" Then
+                bln2 = (a = "-2")
             ElseIf a.StartsWith("-") OrElse a.StartsWith("!") Then
-                ' -wN, -sep, -12, -1, -2 and their ! forms only shape the report
+                ' other flags are accepted and ignored
             Else
                 files.Add(a)
             End If
         Next
         If files.Count <> 2 Then
             Console.Error.WriteLine("compparm: two parameter files are needed: [-i] <reference file> <file>")
-            Return 2
-        End If
-        If Not blnInclude Then
-            Console.Error.WriteLine("compparm: only the -i form is done by this stand-in")
             Return 2
         End If
 
@@ -51,6 +64,11 @@ Public Module Compparm
         Dim current As ParameterFile = ParameterFile.Load(strFile)
 
         Dim sw As StreamWriter = Program.Latin1Stdout()
+        If Not blnInclude Then
+            Report(sw, reference, current, strReference, strFile, intWidth, blnSep, bln12, bln1, bln2)
+            sw.Flush()
+            Return 0
+        End If
         sw.WriteLine("# Parameters of " & strFile & " that differ from " & strReference)
         sw.WriteLine()
         For Each entry As ParameterEntry In current.Entries
@@ -65,5 +83,68 @@ Public Module Compparm
         sw.Flush()
         Return 0
     End Function
+
+    ''' <summary>The text report: file 1 is the first file named, file 2 the second.</summary>
+    Private Sub Report(ByVal sw As StreamWriter, ByVal file1 As ParameterFile, ByVal file2 As ParameterFile, _
+                       ByVal strFile1 As String, ByVal strFile2 As String, ByVal intWidth As Integer, ByVal blnSep As Boolean, _
+                       ByVal bln12 As Boolean, ByVal bln1 As Boolean, ByVal bln2 As Boolean)
+        If intWidth < 10 Then intWidth = 10
+        Dim strSep As String = New String("-"c, intWidth)
+        Dim intCount As Integer = 0
+        WriteCut(sw, "File 1: " & strFile1, intWidth)
+        WriteCut(sw, "File 2: " & strFile2, intWidth)
+        If bln12 Then
+            sw.WriteLine()
+            WriteCut(sw, "Parameters in both files with different values:", intWidth)
+            For Each entry1 As ParameterEntry In file1.Entries
+                Dim entry2 As ParameterEntry = file2.Item(entry1.Name)
+                If entry2 IsNot Nothing AndAlso entry1.Normalized() <> entry2.Normalized() Then
+                    If blnSep Then sw.WriteLine(strSep)
+                    WriteValue(sw, "1: ", entry1, intWidth)
+                    WriteValue(sw, "2: ", entry2, intWidth)
+                    intCount += 1
+                End If
+            Next
+            If blnSep Then sw.WriteLine(strSep)
+        End If
+        If bln1 Then
+            sw.WriteLine()
+            WriteCut(sw, "Parameters only in file 1:", intWidth)
+            For Each entry1 As ParameterEntry In file1.Entries
+                If file2.Item(entry1.Name) Is Nothing Then
+                    If blnSep Then sw.WriteLine(strSep)
+                    WriteValue(sw, "1: ", entry1, intWidth)
+                    intCount += 1
+                End If
+            Next
+            If blnSep Then sw.WriteLine(strSep)
+        End If
+        If bln2 Then
+            sw.WriteLine()
+            WriteCut(sw, "Parameters only in file 2:", intWidth)
+            For Each entry2 As ParameterEntry In file2.Entries
+                If file1.Item(entry2.Name) Is Nothing Then
+                    If blnSep Then sw.WriteLine(strSep)
+                    WriteValue(sw, "2: ", entry2, intWidth)
+                    intCount += 1
+                End If
+            Next
+            If blnSep Then sw.WriteLine(strSep)
+        End If
+        sw.WriteLine()
+        WriteCut(sw, intCount.ToString() & " parameter(s) listed.", intWidth)
+    End Sub
+
+    Private Sub WriteValue(ByVal sw As StreamWriter, ByVal strPrefix As String, ByVal entry As ParameterEntry, ByVal intWidth As Integer)
+        WriteCut(sw, strPrefix & entry.Name & " " & entry.Value, intWidth)
+        For Each strRow As String In entry.Rows
+            WriteCut(sw, "   " & strRow.Trim(), intWidth)
+        Next
+    End Sub
+
+    Private Sub WriteCut(ByVal sw As StreamWriter, ByVal strLine As String, ByVal intWidth As Integer)
+        If strLine.Length > intWidth Then strLine = strLine.Substring(0, intWidth)
+        sw.WriteLine(strLine)
+    End Sub
 
 End Module

@@ -1,6 +1,7 @@
 ' Stand-ins for the model executable and its tools, which cannot be had here. The first argument says which tool:
 '   model     the microsimulation model (called as SPSM.EXE / spsm.exe by the wrappers in stubs/SPSM/win32)
 '   compparm  the parameter file comparison tool (compparm.exe)
+'   glassbox  a glass-box model executable (stubs/GlassBox/glass.exe): -doc writes its metadata, else the model
 '   pupdate   the parameter file update tool (pupdate.exe)
 '   import    the table export tool (import.exe)
 '   goalseek  the goal seeker (goalseek.exe)
@@ -27,6 +28,8 @@ Public Module Program
                 Return Model.Run(toolArgs)
             Case "compparm"
                 Return Compparm.Run(toolArgs)
+            Case "glassbox"
+                Return GlassBox.Run(toolArgs)
             Case "pupdate"
                 Return Pupdate.Run(toolArgs)
             Case "import"
