@@ -188,7 +188,7 @@ Partial Public Class ParameterEditor
     End Sub
 
     Private Sub ParameterEditor_Enter(ByVal sender As System.Object, _
-                                      ByVal e As System.EventArgs) Handles Me.Enter
+                                      ByVal e As System.EventArgs) Handles Me.Enter, Me.Activated
         ' Undo availability follows this editor's own stack.
         If m_objPreviousParameterValues.Count > 0 Then
             Call m_objMDIParent.EnableDisableUndo(True)

@@ -717,6 +717,8 @@ Partial Public Class ParameterEditor
     End Sub
 
     Private Sub ParameterEditor_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
+        ' Mono also raises LostFocus when the focus moves to one of the editor's own controls.
+        If Me.ContainsFocus Then Exit Sub
         m_objMDIParent.m_TopicName = ""
         ' Unlike Validating, this runs FormatValue whatever ValidateValue found, and FormatValue
         ' errors only show a message.
@@ -762,6 +764,8 @@ Partial Public Class ParameterEditor
     End Sub
 
     Private Sub grdValues_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdValues.Validated
+        ' Mono also validates the grid when the focus moves into its own cell editor.
+        If TypeOf Me.ActiveControl Is DataGridTextBox Then Exit Sub
 
         Try
 
