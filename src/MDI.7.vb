@@ -481,6 +481,7 @@ Partial Public Class MDI
                         mnuFileLoadState.Enabled = True
                         mnuFileSaveState.Enabled = True
                         mnuFilePrint.Enabled = True
+                        tbrContextSensitiveHelp.Enabled = True
 
                         mnuViewControlParameters.Enabled = True
                         mnuViewAdjustmentParameters.Enabled = True
