@@ -107,33 +107,28 @@ Public Module Compparm
             Next
             If blnSep Then sw.WriteLine(strSep)
         End If
-        If bln1 Then
-            sw.WriteLine()
-            WriteCut(sw, "Parameters only in file 1:", intWidth)
-            For Each entry1 As ParameterEntry In file1.Entries
-                If file2.Item(entry1.Name) Is Nothing Then
-                    If blnSep Then sw.WriteLine(strSep)
-                    WriteValue(sw, "1: ", entry1, intWidth)
-                    intCount += 1
-                End If
-            Next
-            If blnSep Then sw.WriteLine(strSep)
-        End If
-        If bln2 Then
-            sw.WriteLine()
-            WriteCut(sw, "Parameters only in file 2:", intWidth)
-            For Each entry2 As ParameterEntry In file2.Entries
-                If file1.Item(entry2.Name) Is Nothing Then
-                    If blnSep Then sw.WriteLine(strSep)
-                    WriteValue(sw, "2: ", entry2, intWidth)
-                    intCount += 1
-                End If
-            Next
-            If blnSep Then sw.WriteLine(strSep)
-        End If
+        If bln1 Then intCount += ReportOnlyIn(sw, "1", file1, file2, intWidth, blnSep, strSep)
+        If bln2 Then intCount += ReportOnlyIn(sw, "2", file2, file1, intWidth, blnSep, strSep)
         sw.WriteLine()
         WriteCut(sw, intCount.ToString() & " parameter(s) listed.", intWidth)
     End Sub
+
+    ''' <summary>Lists the parameters of fileThis that fileOther lacks; returns how many.</summary>
+    Private Function ReportOnlyIn(ByVal sw As StreamWriter, ByVal strNumber As String, ByVal fileThis As ParameterFile, ByVal fileOther As ParameterFile, _
+                                  ByVal intWidth As Integer, ByVal blnSep As Boolean, ByVal strSep As String) As Integer
+        Dim intCount As Integer = 0
+        sw.WriteLine()
+        WriteCut(sw, "Parameters only in file " & strNumber & ":", intWidth)
+        For Each entry As ParameterEntry In fileThis.Entries
+            If fileOther.Item(entry.Name) Is Nothing Then
+                If blnSep Then sw.WriteLine(strSep)
+                WriteValue(sw, strNumber & ": ", entry, intWidth)
+                intCount += 1
+            End If
+        Next
+        If blnSep Then sw.WriteLine(strSep)
+        Return intCount
+    End Function
 
     Private Sub WriteValue(ByVal sw As StreamWriter, ByVal strPrefix As String, ByVal entry As ParameterEntry, ByVal intWidth As Integer)
         WriteCut(sw, strPrefix & entry.Name & " " & entry.Value, intWidth)
