@@ -104,6 +104,11 @@ Partial Public Class GoalSeeker
     ''' </summary>
     Dim intcboTablesMaxLen As Integer
 
+    ''' <summary>
+    ''' The simulation's first table when the table list was loaded.
+    ''' </summary>
+    Private m_objFirstTableListed As Table
+
     Private Sub GoalSeeker_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             m_blnLoading = True
@@ -175,6 +180,7 @@ Partial Public Class GoalSeeker
         Dim strItem As String
         cboTables.Items.Clear()
         intcboTablesMaxLen = 0
+        m_objFirstTableListed = If(m_objSimulation.Tables.Count > 0, m_objSimulation.Tables(0), Nothing)
         For Each objTable As Table In m_objSimulation.Tables
             If Not objTable.IsDistribution AndAlso g_regexTableNumberFormat.IsMatch(objTable.TableNumber) Then
                 strItem = objTable.TableNumber & ": " & objTable.Title
@@ -182,6 +188,8 @@ Partial Public Class GoalSeeker
                 intcboTablesMaxLen = Math.Max(intcboTablesMaxLen, TextRenderer.MeasureText(strItem, cboTables.Font).Width + SystemInformation.VerticalScrollBarWidth)
             End If
         Next
+        ' Set before the list opens: Mono sizes the list before it raises DropDown or Click.
+        cboTables.DropDownWidth = Math.Max(cboTables.Width, intcboTablesMaxLen)
     End Sub
 
     Private Function CurrentTable() As Table
@@ -239,19 +247,19 @@ Partial Public Class GoalSeeker
 
     Private Sub GroupBox1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBox1.Enter
         Try
-            ' A run while the form is open rebuilds the simulation's tables.
+            ' A run while the form is open reads the simulation's tables again, as new Table objects.
             If m_blnLoading Then Exit Sub
-            Dim intTables As Integer = 0
-            For Each objTable As Table In m_objSimulation.Tables
-                If Not objTable.IsDistribution AndAlso g_regexTableNumberFormat.IsMatch(objTable.TableNumber) Then intTables += 1
-            Next
-            If intTables <> cboTables.Items.Count Then
+            If m_objSimulation.Tables.Count > 0 AndAlso m_objSimulation.Tables(0) IsNot m_objFirstTableListed Then
                 Dim strRow As String = txtTableRowNumber.Text
                 Dim strColumn As String = txtTableColumnNumber.Text
                 LoadTableList()
+                cboTables.SelectedIndex = cboTables.FindString(txtTableNumber.Text.Trim & ":")
                 LoadRowsColumns(CurrentTable())
                 txtTableRowNumber.Text = strRow
                 txtTableColumnNumber.Text = strColumn
+                ' The chosen row and column are selected again in their lists.
+                If g_regexPositiveInteger.IsMatch(strRow) AndAlso CInt(strRow) <= cboTableRows.Items.Count Then cboTableRows.SelectedIndex = CInt(strRow) - 1
+                If g_regexPositiveInteger.IsMatch(strColumn) AndAlso CInt(strColumn) <= cboTableColumns.Items.Count Then cboTableColumns.SelectedIndex = CInt(strColumn) - 1
                 ShowCurrentValue()
             End If
         Catch ex As Exception
@@ -262,7 +270,6 @@ Partial Public Class GoalSeeker
     Private Sub cboTables_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTables.Click
         Try
             If m_blnLoading Then Exit Sub
-            cboTables.DropDownWidth = Math.Max(cboTables.Width, intcboTablesMaxLen)
             TakeChosenTable()
         Catch ex As Exception
             MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & Environment.NewLine & ex.StackTrace, g_strRuntimeErrormsg)

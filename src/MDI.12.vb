@@ -182,16 +182,24 @@ Partial Class MDI
                                     ShowTextForm = OpenParameterForm(FindTreeNode(Me.treCtlParams.Nodes(0), strReturn), m_objSimulation.ControlParameters, objLocation, objWindowSize)
                                     ' The window state is applied after the form is opened at the
                                     ' saved location and size.
-                                    ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    If Not IsNothing(ShowTextForm) Then
+                                        ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    End If
                                 Case "ADJ"
                                     ShowTextForm = OpenParameterForm(FindTreeNode(Me.treAdjParams.Nodes(0), strReturn), m_objSimulation.AdjustmentParameters, objLocation, objWindowSize)
-                                    ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    If Not IsNothing(ShowTextForm) Then
+                                        ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    End If
                                 Case "BTT"
                                     ShowTextForm = OpenParameterForm(FindTreeNode(Me.treBTTParams.Nodes(0), strReturn), m_objSimulation.BaseTaxTransferParameters, objLocation, objWindowSize)
-                                    ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    If Not IsNothing(ShowTextForm) Then
+                                        ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    End If
                                 Case "VTT"
                                     ShowTextForm = OpenParameterForm(FindTreeNode(Me.treVTTParams.Nodes(0), strReturn), m_objSimulation.VariantTaxTransferParameters, objLocation, objWindowSize)
-                                    ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    If Not IsNothing(ShowTextForm) Then
+                                        ShowTextForm.WindowState = CType(intWindowState, System.Windows.Forms.FormWindowState)
+                                    End If
                                 Case "TBL"
                                     ShowTextForm = OpenTableForm(strReturn, objLocation, objWindowSize)
                                     ' OpenTableForm can return Nothing, for example when a table

@@ -297,7 +297,7 @@ Partial Public Class MDI
                 If g_blnEnableNotepadForMicrodata Then
                     ' Notepad runs as a separate process and is not a form in m_colShowText, so
                     ' the check above never finds it. Each click starts another Notepad.
-                    Process.Start("Notepad.exe", strFileName)
+                    Process.Start("Notepad.exe", """" & strFileName & """")
                 Else
                     OpenViewerFormText(g_enuViewerType.Microdata, _
                                        strFileName, g_strGEN_MICRODATA_VIEWER_TITLE, New System.Drawing.Point(-1, -1))

@@ -155,7 +155,7 @@ Partial Public Class ParameterEditor
                 Else
                     ' The edit-window collection is keyed by the parameter name with trailing "*"
                     ' characters removed.
-                    m_colEditWindows.Remove(Me.ParmName.Substring(SPSM.g_strPED_TITLE.Length).TrimEnd(CType("*", Char)))
+                    m_colEditWindows.Remove(Me.ParmName.TrimEnd(CType("*", Char)))
                     If m_objPreviousParameterValues.Count > 0 Then
                         Call m_objMDIParent.EnableDisableUndo(True)
                     Else

@@ -271,7 +271,7 @@ Partial Module SPSM
                     Case System.Windows.Forms.Keys.F2
                         g_frmMDI.cboAllParameters.Focus()
                     Case System.Windows.Forms.Keys.F3
-                        If g_frmMDI.mnuFileExecuteSimulation.Visible Then
+                        If g_frmMDI.mnuFileExecuteSimulation.Enabled Then
                             g_frmMDI.Execute()
                         End If
                     Case System.Windows.Forms.Keys.F4

@@ -146,7 +146,8 @@ Partial Class SimulationManagement
         'cboVariant
         '
         Me.cboVariant.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboVariant.ItemHeight = 13
+        ' 15, not 13: Mono draws no items in a drop-down whose ItemHeight is below the font's height.
+        Me.cboVariant.ItemHeight = 15
         Me.cboVariant.Location = New System.Drawing.Point(400, 56)
         Me.cboVariant.Name = "cboVariant"
         Me.cboVariant.Size = New System.Drawing.Size(121, 21)
@@ -155,7 +156,7 @@ Partial Class SimulationManagement
         'cboBase
         '
         Me.cboBase.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboBase.ItemHeight = 13
+        Me.cboBase.ItemHeight = 15
         Me.cboBase.Location = New System.Drawing.Point(144, 56)
         Me.cboBase.Name = "cboBase"
         Me.cboBase.Size = New System.Drawing.Size(121, 21)

@@ -79,6 +79,32 @@ Public Class SimulationTests
         Assert.Equal("1800.00", frmMain.m_objSimulation.VariantTaxTransferParameters("CHILDBEN").Value.Trim)
     End Sub
 
+    ' The menus validate the open editors against the values the trees hold: after Save those are the saved ones.
+    <Fact>
+    Public Sub AfterSaveOpeningAMenuMarksNothingUnsaved()
+        Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
+        EditValue(frmMain, frmMain.treVTTParams, frmMain.m_objSimulation.VariantTaxTransferParameters, "CHILDBEN", "1800.00")
+        SaveAs(frmMain, "saved")
+        GetType(MDI).GetMethod("mnuFile_Popup", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMain, {frmMain.mnuFile, EventArgs.Empty})
+        Assert.Empty(m_colMessages)
+        Assert.DoesNotContain("*", frmMain.FindTreeNode(frmMain.treVTTParams.Nodes(0), "CHILDBEN").Text)
+        ' Close asks nothing.
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileCloseSimulation.PerformClick(), m_colMessages)
+        Assert.Empty(m_colMessages)
+    End Sub
+
+    <Fact>
+    Public Sub F3WithNoSimulationOpenWritesAndRunsNothing()
+        Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
+        Dim strFolder As String = SaveAs(frmMain, "closed")
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileCloseSimulation.PerformClick(), m_colMessages)
+        Dim strFiles() As String = Directory.GetFiles(strFolder)
+        Dim objKeyUp As Message = Message.Create(frmMain.Handle, 257, New IntPtr(Keys.F3), IntPtr.Zero)
+        TestEnvironment.AnswerModals(Sub() CType(New SPSM.FilterKeyboardInput, IMessageFilter).PreFilterMessage(objKeyUp), m_colMessages)
+        Assert.Empty(m_colMessages)
+        Assert.Equal(strFiles, Directory.GetFiles(strFolder))
+    End Sub
+
     <Fact>
     Public Sub ExecuteShowsTablesThatFollowTheParameters()
         Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
