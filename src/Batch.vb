@@ -142,7 +142,11 @@ Public Class Batch
                     newRow.Item(2) = False
                     newRow.Item(3) = txtExecutable.Text
                     newRow.Item(4) = txtSimulation.Text
+                    ' Mono's grid moves to a first row before it knows of it, and then no cell can be
+                    ' chosen: it is unbound while the row is added.
+                    grdBatches.DataSource = Nothing
                     m_dtBatches.Rows.Add(newRow)
+                    grdBatches.DataSource = m_dtBatches.DefaultView
                 Else
                     System.Windows.Forms.MessageBox.Show(g_strGEN_INVALID_FILEPATHNAME, g_strMDI_MESSAGEBOX_TITLE, MessageBoxButtons.OK)
                     txtSimulation.Focus()
@@ -173,8 +177,8 @@ Public Class Batch
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
-        ' CurrentRowIndex is -1 when the grid has no current row.
-        If grdBatches.CurrentRowIndex <> -1 Then
+        ' CurrentRowIndex is -1 when the grid has no current row (0 under Mono, for an empty grid).
+        If grdBatches.CurrentRowIndex <> -1 AndAlso m_dtBatches.Rows.Count > 0 Then
             m_dtBatches.Rows(grdBatches.CurrentRowIndex).Delete()
             ' Removes the Deleted row from Rows so counts and indices stay in step with the grid.
             m_dtBatches.AcceptChanges()

@@ -427,6 +427,9 @@ Partial Public Class ParameterEditor
                     AddHandler m_dtValue.ColumnChanging, AddressOf m_dtValue_ColumnChanging
                     AddHandler m_dtValue.ColumnChanged, AddressOf m_dtValue_ColumnChanged
                     AddHandler m_dtValue.RowChanged, AddressOf m_dtValue_RowChanged
+                    For Each objColumnStyle As DataGridTextBoxColumn In grdValues.TableStyles(0).GridColumnStyles
+                        AddHandler objColumnStyle.TextBox.KeyPress, AddressOf grdValuesCell_KeyPress
+                    Next
 
                     'adding from memory or removing rows from a vector is not allowed
                     If ((m_objParameter.ParmType = g_enuParmType.table) Or (m_objParameter.ParmType = g_enuParmType.vector)) And _

@@ -115,6 +115,9 @@ Partial Public Class ParameterEditor
                     m_blnNoValidation = False
                 End If
             Else
+                ' Mono's cell editor commits its text again while this commit runs (ColumnChanged,
+                ' EndEditGrdValues): it is told it holds no edit, or the refusal comes back for ever.
+                CType(CType(grdValues.TableStyles(0).GridColumnStyles(e.Column.Ordinal), DataGridTextBoxColumn).TextBox, DataGridTextBox).IsInEditOrNavigateMode = True
                 ' A rejected entry never stays in the cell. An empty (DBNull) cell gets 1 for
                 ' option parameters and 0 otherwise, and a filled cell keeps its old value. The
                 ' message is shown in every case.

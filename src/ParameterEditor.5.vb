@@ -305,6 +305,9 @@ Partial Public Class ParameterEditor
 
         Try
             m_blnNoValidation = True
+            ' Mono's grid moves to a new first row before it knows of it, and then no cell can be
+            ' chosen: it is unbound while the rows are replaced, and bound again below.
+            grdValues.DataSource = Nothing
             m_dtValue.Clear()
 
             ' A vector has one value per row in column 0, so "1,2,3" gives three rows.
@@ -346,6 +349,7 @@ Partial Public Class ParameterEditor
             MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & System.Environment.NewLine _
                                            & ex.StackTrace, g_strRuntimeErrormsg, MessageBoxButtons.OK)
         Finally
+            grdValues.DataSource = m_dtValue.DefaultView
             m_blnNoValidation = False
         End Try
     End Sub

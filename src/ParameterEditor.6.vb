@@ -592,10 +592,12 @@ Partial Public Class ParameterEditor
                     End If
                 End If
 
+                ' Unbound while the row is added, as in InsertDatagridValues (an empty table's first row).
+                grdValues.DataSource = Nothing
                 dt.Rows.Add(objRow)
                 ' AcceptChanges leaves the new row Unchanged instead of Added.
                 dt.AcceptChanges()
-                grdValues.DataSource = dt
+                grdValues.DataSource = dt.DefaultView
 
                 MarkAsChanged()
 
@@ -677,7 +679,7 @@ Partial Public Class ParameterEditor
             Else
                 dt.Rows.RemoveAt(intRow)
                 dt.AcceptChanges()
-                grdValues.DataSource = dt
+                grdValues.DataSource = dt.DefaultView
 
                 MarkAsChanged()
 
@@ -763,9 +765,16 @@ Partial Public Class ParameterEditor
         End Try
     End Sub
 
+    Private Sub grdValuesCell_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        ' Mono takes the Tab key's character, which comes after the grid has moved on, for typing in
+        ' the cell editor, which then writes its text again: into the next current cell of its column.
+        If e.KeyChar = ControlChars.Tab Then CType(sender, DataGridTextBox).IsInEditOrNavigateMode = True
+    End Sub
+
     Private Sub grdValues_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdValues.Validated
-        ' Mono also validates the grid when the focus moves into its own cell editor.
-        If TypeOf Me.ActiveControl Is DataGridTextBox Then Exit Sub
+        ' Mono also validates the grid while the focus moves within the editor (into its own cell
+        ' editor, or to Delete Row, whose current row the reformatting would reset).
+        If Me.ContainsFocus Then Exit Sub
 
         Try
 

@@ -23,6 +23,17 @@ Public Class BatchToolsTests
         Next
     End Sub
 
+    ' A mouse click on a grid cell, as the grid receives it: the focus, then the button down and up.
+    Private Shared Sub ClickCell(ByVal grd As DataGrid, ByVal intRow As Integer, ByVal intColumn As Integer)
+        grd.Focus()
+        Dim rctCell As Drawing.Rectangle = grd.GetCellBounds(intRow, intColumn)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, rctCell.X + rctCell.Width \ 2, rctCell.Y + rctCell.Height \ 2, 0)
+        For Each strMethod As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGrid).GetMethod(strMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {e})
+        Next
+    End Sub
+
+    ' Remove with an empty list does nothing; the second job's Export is ticked in the grid (one click chooses the cell, one ticks it).
     <Fact>
     Public Sub BatchRunsTwoSavedSimulationsAndExportsOne()
         Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
@@ -34,6 +45,7 @@ Public Class BatchToolsTests
 
         Dim frmBatch As New Batch(frmMain.m_objSimulation)
         frmBatch.Show()
+        frmBatch.btnRemove.PerformClick()
         TestEnvironment.AnswerModals(Sub() frmBatch.btnBrowse.PerformClick(), m_colMessages, Path.Combine(strDir1, "sim1.cpr"))
         frmBatch.btnAdd.PerformClick()
         TestEnvironment.AnswerModals(Sub() frmBatch.btnBrowse.PerformClick(), m_colMessages, Path.Combine(strDir2, "sim2.cpr"))
@@ -41,9 +53,12 @@ Public Class BatchToolsTests
         Dim dtBatches As DataTable = CType(frmBatch.grdBatches.DataSource, DataView).Table
         Assert.Equal(2, dtBatches.Rows.Count)
         Assert.StartsWith("sim1.cpr - ", CStr(dtBatches.Rows(0)("Job")))
-        dtBatches.Rows(1)("ExportFlag") = True
+        ClickCell(frmBatch.grdBatches, 1, 2)
+        ClickCell(frmBatch.grdBatches, 1, 2)
+        frmBatch.btnExecute.Focus()
         TestEnvironment.AnswerModals(Sub() frmBatch.btnExecute.PerformClick(), m_colMessages, Path.Combine(strDir1, "runs.bat"))
         Assert.Empty(m_colMessages)
+        Assert.Single(File.ReadAllLines(Path.Combine(strDir1, "runs.bat")), Function(l) l.Contains("import.exe"" " & Path.Combine(strDir2, "sim2") & ".tbl sim2"))
 
         WaitForFiles(Path.Combine(strDir1, "sim1.log"), Path.Combine(strDir1, "sim1.tbl"),
                      Path.Combine(strDir2, "sim2.log"), Path.Combine(strDir2, "sim2.tbl"), Path.Combine(strDir2, "sim2_0.csv"))

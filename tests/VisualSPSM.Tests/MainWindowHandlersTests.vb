@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's search box, menus, toolbar and tables tree, used as a user does after New simulation.
+' The main window's search box, menus, toolbar, tables tree and table editors, used as a user does after New simulation.
 Public Class MainWindowHandlersTests
     Implements IDisposable
 
@@ -25,10 +25,12 @@ Public Class MainWindowHandlersTests
 
     ' The windows are disposed, not closed: closing would validate the editors.
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frmChild As Form In m_frmMain.MdiChildren
-            frmChild.Dispose()
-        Next
-        m_frmMain.Dispose()
+        TestEnvironment.AnswerModals(Sub()
+                                         For Each frmChild As Form In m_frmMain.MdiChildren
+                                             frmChild.Dispose()
+                                         Next
+                                         m_frmMain.Dispose()
+                                     End Sub, New List(Of String))
     End Sub
 
     ' Raises a control's event as the control itself does, through its protected On<Event> method.
@@ -174,6 +176,54 @@ Public Class MainWindowHandlersTests
         Assert.NotNull(OpenTableWindow("1U"))
         ClickNode(tnRoot.Nodes(0).Nodes(0).Nodes(0))
         Assert.NotNull(OpenTableWindow("0"))
+    End Sub
+
+    ' A table editor's grid as a user types in it: the cell made current, its editor given the text.
+    Private Shared Sub TypeInCell(ByVal grd As DataGrid, ByVal intRow As Integer, ByVal intColumn As Integer, ByVal strText As String)
+        grd.CurrentCell = New DataGridCell(intRow, intColumn)
+        CType(grd.TableStyles(0).GridColumnStyles(intColumn), DataGridTextBoxColumn).TextBox.Text = strText
+    End Sub
+
+    <Fact>
+    Public Sub RefusedGridValueGivesOneMessageAndKeepsTheOldValue()
+        m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "SURTAX")
+        Dim grd As DataGrid = OpenEditors.Single.grdValues
+        Dim txtCell As TextBox = CType(grd.TableStyles(0).GridColumnStyles(0), DataGridTextBoxColumn).TextBox
+        ' Were the refusal to come back for ever, the cell editor is given the old value after a third message.
+        Dim tmrGuard As New Timer With {.Interval = 100}
+        AddHandler tmrGuard.Tick, Sub() If m_colMessages.Count > 2 Then txtCell.Text = "10000"
+        tmrGuard.Start()
+        TypeInCell(grd, 1, 0, "abc")
+        TestEnvironment.AnswerModals(Sub() grd.CurrentCell = New DataGridCell(0, 2), m_colMessages)
+        tmrGuard.Stop()
+        Assert.Equal({g_strPED_INVALID_DECIMAL}, m_colMessages)
+        Assert.Equal("10000", CStr(grd(1, 0)))
+        Assert.Equal(New DataGridCell(0, 2), grd.CurrentCell)
+    End Sub
+
+    ' Add Row, the new row filled (leaving a cell by Tab), then another row chosen and Delete Row, each button reached as a click does (the focus first).
+    <Fact>
+    Public Sub RowAddedAndFilledReachesTheParameterAndTheChosenRowIsDeleted()
+        m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "SURTAX")
+        Dim frmEditor As ParameterEditor = OpenEditors.Single
+        Dim grd As DataGrid = frmEditor.grdValues
+        TestEnvironment.AnswerModals(Sub()
+                                         TypeInCell(grd, 1, 2, "0.050")
+                                         frmEditor.btnAddRow.Focus()
+                                         frmEditor.btnAddRow.PerformClick()
+                                         grd.Focus()
+                                         TypeInCell(grd, 3, 0, "50000")
+                                         TypeInCell(grd, 3, 2, "0.1")
+                                         ' Mono gives the Tab key's character to the first cell's editor after the move.
+                                         Raise(CType(grd.TableStyles(0).GridColumnStyles(0), DataGridTextBoxColumn).TextBox, "OnKeyPress", New KeyPressEventArgs(ControlChars.Tab))
+                                         grd.CurrentCell = New DataGridCell(0, 0)
+                                         grd.CurrentCell = New DataGridCell(1, 0)
+                                         frmEditor.btnDeleteRow.Focus()
+                                         frmEditor.btnDeleteRow.PerformClick()
+                                     End Sub, m_colMessages)
+        Assert.Empty(m_colMessages)
+        Assert.Equal("0,0.00,0.000;30000,(?),0.080;50000,(?),0.1", m_frmMain.m_objSimulation.BaseTaxTransferParameters("SURTAX").Value)
+        Assert.Contains("*", m_frmMain.FindTreeNode(m_frmMain.treBTTParams.Nodes(0), "SURTAX").Text)
     End Sub
 
     ' The printer is whatever the machine has (CUPS with its PDF printer here); the printed text is the window's.
