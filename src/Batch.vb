@@ -325,8 +325,7 @@ Public Class Batch
                 ' The command shell runs the .bat, as shell-executing a .bat does on Windows.
                 myProcess.StartInfo.FileName = "CMD.EXE"
                 myProcess.StartInfo.Arguments = "/C """ & m_strLastBatchSaved & """"
-                ' Shell execution lets Windows run the .bat through its file association. Output
-                ' cannot be redirected in this mode.
+                ' Output cannot be redirected with shell execution.
                 myProcess.StartInfo.UseShellExecute = True
                 myProcess.StartInfo.RedirectStandardOutput = False
                 myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal

@@ -404,8 +404,10 @@ Partial Public Class MDI
             'Display the current executable in the status bar
             SetStatusBar(g_enuStatusBarPanel.CurrentExecutable, g_strMDI_CURRENT_EXECUTABLE, g_enuMouseCursors.Arrow)
 
-            ' The base and variant trees are rebuilt from the metadata of the executable in use,
-            ' named as LoadMetaData names it. The parameter values are kept.
+            ' Only the metadata document is reloaded, from the executable in use and named as
+            ' LoadMetaData names it, for later rebuilds of the base and variant trees
+            ' (UpdateBASMETH, UpdateVARMETH). The trees and values stay: LoadMetaData would
+            ' rebuild every parameter collection and lose the values.
             Dim strMetaDataFile As String = g_strMDI_CURRENT_EXECUTABLE_PATH & "\" & g_strMDI_CURRENT_EXECUTABLE.Split(".".ToCharArray)(0) & g_strInterfaceLanguage.ToUpper & ".xml"
             If File.Exists(strMetaDataFile) Then
                 m_objSimulation.ParameterMetaData.Load(strMetaDataFile)

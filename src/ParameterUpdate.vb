@@ -156,8 +156,7 @@ Public Class ParameterUpdate
                 ' The command shell runs the .bat, as shell-executing a .bat does on Windows.
                 prcBatch.StartInfo.FileName = "CMD.EXE"
                 prcBatch.StartInfo.Arguments = "/C """ & m_strLastBatchSaved & """"
-                ' Shell execute lets a .bat path be started directly. Start does not wait, so the
-                ' message below follows the launch, not the finish.
+                ' Start does not wait, so the message below follows the launch, not the finish.
                 prcBatch.StartInfo.UseShellExecute = True
                 prcBatch.StartInfo.RedirectStandardOutput = False
                 prcBatch.StartInfo.WindowStyle = ProcessWindowStyle.Hidden

@@ -1453,7 +1453,7 @@ Public Class SPSMUPG
                     ' Outside the compatibility path, the caller's collection keeps every metadata
                     ' entry and receives only Value, Modified, Source and Update. Rows, SourceENG,
                     ' SourceFRE and Hidden stay on the uploaded copies. Every name here came from
-                    ' the metadata, so GetItem finds it.
+                    ' the metadata, so Item finds it.
                     For Each temp In colUpLoadedParameters
                         colParamCollection.Item(temp.Name).Value = colUpLoadedParameters.Item(temp.Name).Value
                         colParamCollection.Item(temp.Name).Modified = colUpLoadedParameters.Item(temp.Name).Modified

@@ -18,7 +18,7 @@ Public Module Program
 
     Public Function Main(ByVal args() As String) As Integer
         If args.Length = 0 Then
-            Console.Error.WriteLine("usage: StandIns.exe model|compparm|pupdate|import <arguments>")
+            Console.Error.WriteLine("usage: StandIns.exe model|compparm|glassbox|pupdate|import|goalseek <arguments>")
             Return 2
         End If
         Dim toolArgs(args.Length - 2) As String

@@ -135,7 +135,7 @@ Public Class MainWindowHandlersTests
         m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "PHASEINC")
         OpenEditors.Single.txtNewValue.Text = "12a"
         TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.mnuWindow, "OnPopup", EventArgs.Empty), m_colMessages)
-        Assert.NotEmpty(m_colMessages)
+        Assert.Equal({g_strPED_INVALID_INTEGER}, m_colMessages)
         Assert.Equal("30000", m_frmMain.m_objSimulation.BaseTaxTransferParameters("PHASEINC").Value.Trim)
     End Sub
 
@@ -229,19 +229,32 @@ Public Class MainWindowHandlersTests
     ' The printer is whatever the machine has (CUPS with its PDF printer here); the printed text is the window's.
     <Fact>
     Public Sub PrintPrintsTheActiveTableOrLog()
+        Dim dtmStart As Date = Now
         LoadSampleTables()
-        Dim frmTable As ShowTable = CType(m_frmMain.OpenTableForm("1U", New Drawing.Point(-1, -1)), ShowTable)
-        Dim strText As String = CStr(GetType(MDI).GetMethod("TableText", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_frmMain, {frmTable}))
-        Assert.Contains("User table", strText)
-        Assert.Matches("(?m)^A +1\r$", strText)
+        m_frmMain.OpenTableForm("1U", New Drawing.Point(-1, -1))
         TestEnvironment.AnswerModals(Sub() m_frmMain.mnuFilePrint.PerformClick(), m_colMessages)
 
         File.WriteAllText(Path.Combine(g_strSimulationDirectory, "run.log"), "Run completed normally." & vbLf)
         m_frmMain.OpenViewerFormRichText(g_enuViewerType.Log, Path.Combine(g_strSimulationDirectory, "run.log"), g_strGEN_LOG_VIEWER_TITLE, New Drawing.Point(-1, -1)).Activate()
         TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.tbrToolBar, "OnButtonClick", New ToolBarButtonClickEventArgs(m_frmMain.tbrPrint)), m_colMessages)
-        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
-            Assert.Empty(m_colMessages)
+        ' A runtime error's message carries its stack trace; a print job without a printer ends in
+        ' the print system's one-line message.
+        Assert.All(m_colMessages, Sub(strMessage) Assert.DoesNotContain(vbLf, strMessage))
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
+            Assert.Equal(2, m_colMessages.Count)
+            Exit Sub
         End If
+        Assert.Empty(m_colMessages)
+        ' The README's PDF printer writes each job into ~/PDF; the table's is the first of the two.
+        Dim strPdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim colJobs As List(Of FileInfo)
+        Dim dtmEnd As Date = Now.AddSeconds(30)
+        Do
+            Threading.Thread.Sleep(500)
+            colJobs = New DirectoryInfo(strPdfFolder).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= dtmStart.AddSeconds(-1)).OrderBy(Function(f) f.LastWriteTime).ToList
+        Loop Until colJobs.Count >= 2 OrElse Now > dtmEnd
+        Dim objText As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & colJobs(0).FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Matches("(?m)^\s*A\s+1\s*$", objText.StandardOutput.ReadToEnd())
     End Sub
 
 End Class

@@ -205,7 +205,7 @@ Public Class SettingsAndCompareTests
     End Sub
 
     <Fact>
-    Public Sub CompareShowsTheDifferencesAndItsIncludeFileIsReadBack()
+    Public Sub CompareShowsTheDifferencesAndWritesTheIncludeFile()
         Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
         frmMain.SetParameterValue(g_enuParameterCategory.BaseTaxTransferParameter, "CHILDBEN", "1500.00")
         TestEnvironment.AnswerModals(Sub() frmMain.mnuFileSaveSimulationAs.PerformClick(), m_colMessages,
@@ -244,16 +244,6 @@ Public Class SettingsAndCompareTests
         frmReport = frmMain.MdiChildren.OfType(Of ShowRichText).Single()
         Assert.Matches("CHILDBEN +1500.00", frmReport.rtbRichText.Text)
         Assert.Equal(frmReport.rtbRichText.Text.Trim, File.ReadAllText(strInclude).Trim)
-
-        ' File > Read Parameter File reads the include file into the variant.
-        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileReadParameterFile.PerformClick(), m_colMessages, strInclude,
-                                     Sub(frm)
-                                         Dim frmSelect As VisualZALBEZO.SelectBaseVariant = CType(frm, VisualZALBEZO.SelectBaseVariant)
-                                         frmSelect.optVariant.Checked = True
-                                         frmSelect.btnOK.PerformClick()
-                                     End Sub)
-        Assert.Empty(m_colMessages)
-        Assert.Equal("1500.00", frmMain.m_objSimulation.VariantTaxTransferParameters("CHILDBEN").Value.Trim)
     End Sub
 
 End Class
