@@ -267,17 +267,9 @@ Partial Public Class GoalSeeker
         End Try
     End Sub
 
-    Private Sub cboTables_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTables.Click
-        Try
-            If m_blnLoading Then Exit Sub
-            TakeChosenTable()
-        Catch ex As Exception
-            MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & Environment.NewLine & ex.StackTrace, g_strRuntimeErrormsg)
-        End Try
-    End Sub
-
-    Private Sub cboTables_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTables.SelectionChangeCommitted
-        ' Click comes before the choice in the list, so the choice itself is taken here.
+    Private Sub cboTables_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTables.SelectionChangeCommitted, cboTables.Click
+        ' Click comes before the choice in the list, so the choice itself is taken on
+        ' SelectionChangeCommitted too.
         Try
             If m_blnLoading Then Exit Sub
             TakeChosenTable()
