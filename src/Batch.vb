@@ -115,8 +115,8 @@ Public Class Batch
                     ' For "C:\sims\base.cpr" this gives "C:\sims", and the next line gives
                     ' "base.cpr". A path with no backslash throws here and is reported by the
                     ' Catch.
-                    Dim strDirectory As String = m_strSimulation.Substring(0, m_strSimulation.LastIndexOfAny("\/".ToCharArray))
-                    Dim strSimulationName As String = m_strSimulation.Substring(m_strSimulation.LastIndexOfAny("\/".ToCharArray) + 1, m_strSimulation.Length - m_strSimulation.LastIndexOfAny("\/".ToCharArray) - 1)
+                    Dim strDirectory As String = txtSimulation.Text.Substring(0, txtSimulation.Text.LastIndexOfAny("\/".ToCharArray))
+                    Dim strSimulationName As String = txtSimulation.Text.Substring(txtSimulation.Text.LastIndexOfAny("\/".ToCharArray) + 1, txtSimulation.Text.Length - txtSimulation.Text.LastIndexOfAny("\/".ToCharArray) - 1)
                     Dim strEnglishDescription As String
                     Dim strFrenchDescription As String
                     ' Only the description for the current language is read. The other one stays
@@ -179,6 +179,9 @@ Public Class Batch
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         ' CurrentRowIndex is -1 when the grid has no current row (0 under Mono, for an empty grid).
         If grdBatches.CurrentRowIndex <> -1 AndAlso m_dtBatches.Rows.Count > 0 Then
+            ' Mono's Export column keeps the tick it read for the current row's index, then paints
+            ' and commits it into the row that comes there: its edit is ended before rows change.
+            grdBatches.EndEdit(DataGridBoolColumn1, grdBatches.CurrentRowIndex, False)
             m_dtBatches.Rows(grdBatches.CurrentRowIndex).Delete()
             ' Removes the Deleted row from Rows so counts and indices stay in step with the grid.
             m_dtBatches.AcceptChanges()
@@ -189,6 +192,8 @@ Public Class Batch
         Try
             If m_dtBatches.Rows.Count > 1 Then
                 If grdBatches.CurrentRowIndex > 0 Then
+                    ' As in btnRemove_Click, for Mono's Export column.
+                    grdBatches.EndEdit(DataGridBoolColumn1, grdBatches.CurrentRowIndex, False)
                     ' Swaps field values with the row above instead of moving the DataRow.
                     Dim strJob As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Job"), String)
                     Dim blnExportFlag As Boolean = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("ExportFlag"), Boolean)
@@ -218,6 +223,8 @@ Public Class Batch
             If m_dtBatches.Rows.Count > 1 Then
                 ' On the last row there is nothing below, so nothing happens.
                 If grdBatches.CurrentRowIndex < m_dtBatches.Rows.Count - 1 Then
+                    ' As in btnRemove_Click, for Mono's Export column.
+                    grdBatches.EndEdit(DataGridBoolColumn1, grdBatches.CurrentRowIndex, False)
                     Dim strJob As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Job"), String)
                     Dim blnExportFlag As Boolean = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("ExportFlag"), Boolean)
                     Dim strExecutable As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Executable"), String)

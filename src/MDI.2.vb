@@ -22,6 +22,8 @@ Partial Public Class MDI
 		m_colShowTable = New Collection
 		m_colShowText = New Collection
 		DeletedTabPages = New ArrayList
+		' Mono's toolbar takes the focus when clicked (.NET's never does), so Help on Item lost the active editor.
+		GetType(Control).GetMethod("SetStyle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tbrToolBar, New Object() {ControlStyles.Selectable, False})
 	End Sub
 
 	Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -46,7 +46,7 @@ Partial Public Class ParameterEditor
                         objMatch = SPSM.g_regexRegularInteger.Match(CStr(e.ProposedValue))
                         blnIsValid = objMatch.Success
                         If Not blnIsValid Then
-                            strMessage = SPSM.g_strPED_INVALID_OPTION
+                            strMessage = SPSM.g_strPED_INVALID_INTEGER
                         End If
                     End If
                 Case "double"

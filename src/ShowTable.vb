@@ -300,7 +300,7 @@ Partial Public Class ShowTable
         Me.Cursor = Cursors.Arrow
     End Sub
 
-    Friend Function TableToString(ByVal dt As DataTable) As String
+    Private Function TableToString(ByVal dt As DataTable) As String
         Me.Cursor = Cursors.WaitCursor
         ' The output is the table name line, a tab-separated header row, then one tab-separated
         ' line per row, each ending in CRLF.

@@ -33,18 +33,23 @@ Public Class BatchToolsTests
         Next
     End Sub
 
+    ' New simulation saved as sim1.cpr in one folder and as sim2.cpr in the other, then Tools > Batch opened.
+    Private Function BatchAfterSavingTwoSimulations(ByVal strDir1 As String, ByVal strDir2 As String) As Batch
+        Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileSaveSimulationAs.PerformClick(), m_colMessages, Path.Combine(strDir1, "sim1.cpr"))
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileSaveSimulationAs.PerformClick(), m_colMessages, Path.Combine(strDir2, "sim2.cpr"))
+        Dim frmBatch As New Batch(frmMain.m_objSimulation)
+        frmBatch.Show()
+        Return frmBatch
+    End Function
+
     ' Remove with an empty list does nothing; the second job's Export is ticked in the grid (one click chooses the cell, one ticks it).
     <Fact>
     Public Sub BatchRunsTwoSavedSimulationsAndExportsOne()
-        Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
         Dim strDir1 As String = TestEnvironment.NewTemporaryFolder()
         Dim strDir2 As String = TestEnvironment.NewTemporaryFolder()
-        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileSaveSimulationAs.PerformClick(), m_colMessages, Path.Combine(strDir1, "sim1.cpr"))
-        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileSaveSimulationAs.PerformClick(), m_colMessages, Path.Combine(strDir2, "sim2.cpr"))
+        Dim frmBatch As Batch = BatchAfterSavingTwoSimulations(strDir1, strDir2)
         Assert.Empty(m_colMessages)
-
-        Dim frmBatch As New Batch(frmMain.m_objSimulation)
-        frmBatch.Show()
         frmBatch.btnRemove.PerformClick()
         TestEnvironment.AnswerModals(Sub() frmBatch.btnBrowse.PerformClick(), m_colMessages, Path.Combine(strDir1, "sim1.cpr"))
         frmBatch.btnAdd.PerformClick()
@@ -63,6 +68,34 @@ Public Class BatchToolsTests
         WaitForFiles(Path.Combine(strDir1, "sim1.log"), Path.Combine(strDir1, "sim1.tbl"),
                      Path.Combine(strDir2, "sim2.log"), Path.Combine(strDir2, "sim2.tbl"), Path.Combine(strDir2, "sim2_0.csv"))
         Assert.Empty(Directory.GetFiles(strDir1, "*.csv"))
+        frmBatch.Close()
+    End Sub
+
+    ' A path typed after another was browsed is added under its own name; a ticked job moved down, with its Export cell current, keeps its tick when the job moved above it is removed.
+    <Fact>
+    Public Sub TypedPathNamesItsJobAndTicksStayWithTheirJobsAfterMoveAndRemove()
+        Dim strDir1 As String = TestEnvironment.NewTemporaryFolder()
+        Dim strDir2 As String = TestEnvironment.NewTemporaryFolder()
+        Dim frmBatch As Batch = BatchAfterSavingTwoSimulations(strDir1, strDir2)
+        TestEnvironment.AnswerModals(Sub() frmBatch.btnBrowse.PerformClick(), m_colMessages, Path.Combine(strDir1, "sim1.cpr"))
+        frmBatch.btnAdd.PerformClick()
+        frmBatch.txtSimulation.Text = Path.Combine(strDir2, "sim2.cpr")
+        frmBatch.btnAdd.PerformClick()
+        Dim dtBatches As DataTable = CType(frmBatch.grdBatches.DataSource, DataView).Table
+        Assert.StartsWith("sim2.cpr - ", CStr(dtBatches.Rows(1)("Job")))
+
+        ClickCell(frmBatch.grdBatches, 0, 2)
+        ClickCell(frmBatch.grdBatches, 0, 2)
+        For Each btnMove As Button In {frmBatch.btnMoveDown, frmBatch.btnRemove}
+            btnMove.Focus()
+            btnMove.PerformClick()
+        Next
+        frmBatch.btnSave.Focus()
+        TestEnvironment.AnswerModals(Sub() frmBatch.btnSave.PerformClick(), m_colMessages, Path.Combine(strDir1, "runs.bat"))
+        Assert.Empty(m_colMessages)
+        Dim strLines() As String = File.ReadAllLines(Path.Combine(strDir1, "runs.bat"))
+        Assert.DoesNotContain(strLines, Function(l) l.Contains("sim2"))
+        Assert.Equal({Path.Combine(strDir1, "sim1") & ".tbl sim1"}, strLines.Where(Function(l) l.Contains("import.exe")).Select(Function(l) l.Substring(l.LastIndexOf(""" ") + 2)))
         frmBatch.Close()
     End Sub
 
@@ -115,7 +148,7 @@ Public Class BatchToolsTests
         Dim strFolder As String = Path.Combine(g_strSimulationDirectory, "CSV")
         WaitForFiles(Path.Combine(strFolder, "run1_0.csv"), Path.Combine(strFolder, "run1_1U.csv"), Path.Combine(strFolder, "run1_D.csv"))
         Threading.Thread.Sleep(500)
-        Assert.Contains("Count;10;12", File.ReadAllLines(Path.Combine(strFolder, "run1_0.csv")))
+        Assert.Contains("Count;10;12;2", File.ReadAllLines(Path.Combine(strFolder, "run1_0.csv")))
     End Sub
 
 End Class

@@ -139,7 +139,7 @@ Public Class MainWindowHandlersTests
         Assert.Equal("30000", m_frmMain.m_objSimulation.BaseTaxTransferParameters("PHASEINC").Value.Trim)
     End Sub
 
-    ' New (made in the constructor), Help and the editor's Help reach the help viewer stand-in with the file and keyword.
+    ' New (made in the constructor), Help, the editor's Help and Help on Item reach the help viewer stand-in with the file and keyword.
     <Fact>
     Public Sub ToolbarButtonsDoWhatTheirMenuItemsDo()
         Assert.True(m_frmMain.treBTTParams.Nodes(0).Nodes.Count > 0)
@@ -150,8 +150,14 @@ Public Class MainWindowHandlersTests
             TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.tbrToolBar, "OnButtonClick", New ToolBarButtonClickEventArgs(m_frmMain.tbrHelp)), m_colMessages)
             TestEnvironment.AnswerModals(Sub() m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "PHASEINC"), m_colMessages)
             TestEnvironment.AnswerModals(Sub() OpenEditors.Single.ParameterHelp(), m_colMessages)
+            ' Help on Item clicked as the mouse does it: the button down and up reach the toolbar's window.
+            Dim rctButton As Drawing.Rectangle = m_frmMain.tbrToolBar.Buttons(m_frmMain.tbrToolBar.Buttons.Count - 1).Rectangle
+            Dim intPoint As Integer = (rctButton.Y + rctButton.Height \ 2) << 16 Or (rctButton.X + rctButton.Width \ 2)
+            For Each intMessage As Integer In {&H201, &H202}
+                GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_frmMain.tbrToolBar, {Message.Create(m_frmMain.tbrToolBar.Handle, intMessage, New IntPtr(intMessage - &H200), New IntPtr(intPoint))})
+            Next
             Dim dteEnd As Date = Now.AddSeconds(10)
-            While (Not File.Exists(strLog) OrElse File.ReadAllLines(strLog).Length < 2) AndAlso Now < dteEnd
+            While (Not File.Exists(strLog) OrElse File.ReadAllLines(strLog).Length < 3) AndAlso Now < dteEnd
                 Threading.Thread.Sleep(100)
             End While
         Finally
@@ -163,6 +169,7 @@ Public Class MainWindowHandlersTests
         Dim strLines() As String = File.ReadAllLines(strLog)
         Assert.Matches("^file=.*spsmE\.hlp keyword=$", strLines(0))
         Assert.Matches("^file=.*spsmE\.hlp keyword=PHASEINC$", strLines(1))
+        Assert.Matches("^file=.*spsmE\.hlp keyword=PHASEINC$", strLines(2))
         Assert.Empty(m_colMessages)
     End Sub
 
@@ -186,19 +193,19 @@ Public Class MainWindowHandlersTests
 
     <Fact>
     Public Sub RefusedGridValueGivesOneMessageAndKeepsTheOldValue()
-        m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "SURTAX")
+        m_frmMain.EditComboParameter(m_frmMain.tabBTTParams, "BRACKETS")
         Dim grd As DataGrid = OpenEditors.Single.grdValues
-        Dim txtCell As TextBox = CType(grd.TableStyles(0).GridColumnStyles(0), DataGridTextBoxColumn).TextBox
+        Dim txtCell As TextBox = CType(grd.TableStyles(0).GridColumnStyles(1), DataGridTextBoxColumn).TextBox
         ' Were the refusal to come back for ever, the cell editor is given the old value after a third message.
         Dim tmrGuard As New Timer With {.Interval = 100}
-        AddHandler tmrGuard.Tick, Sub() If m_colMessages.Count > 2 Then txtCell.Text = "10000"
+        AddHandler tmrGuard.Tick, Sub() If m_colMessages.Count > 2 Then txtCell.Text = "22"
         tmrGuard.Start()
-        TypeInCell(grd, 1, 0, "abc")
-        TestEnvironment.AnswerModals(Sub() grd.CurrentCell = New DataGridCell(0, 2), m_colMessages)
+        TypeInCell(grd, 1, 1, "abc")
+        TestEnvironment.AnswerModals(Sub() grd.CurrentCell = New DataGridCell(0, 0), m_colMessages)
         tmrGuard.Stop()
-        Assert.Equal({g_strPED_INVALID_DECIMAL}, m_colMessages)
-        Assert.Equal("10000", CStr(grd(1, 0)))
-        Assert.Equal(New DataGridCell(0, 2), grd.CurrentCell)
+        Assert.Equal({g_strPED_INVALID_INTEGER}, m_colMessages)
+        Assert.Equal("22", CStr(grd(1, 1)).Trim)
+        Assert.Equal(New DataGridCell(0, 0), grd.CurrentCell)
     End Sub
 
     ' Add Row, the new row filled (leaving a cell by Tab), then another row chosen and Delete Row, each button reached as a click does (the focus first).
@@ -231,7 +238,7 @@ Public Class MainWindowHandlersTests
     Public Sub PrintPrintsTheActiveTableOrLog()
         Dim dtmStart As Date = Now
         LoadSampleTables()
-        m_frmMain.OpenTableForm("1U", New Drawing.Point(-1, -1))
+        m_frmMain.OpenTableForm("0", New Drawing.Point(-1, -1))
         TestEnvironment.AnswerModals(Sub() m_frmMain.mnuFilePrint.PerformClick(), m_colMessages)
 
         File.WriteAllText(Path.Combine(g_strSimulationDirectory, "run.log"), "Run completed normally." & vbLf)
@@ -254,7 +261,12 @@ Public Class MainWindowHandlersTests
             colJobs = New DirectoryInfo(strPdfFolder).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= dtmStart.AddSeconds(-1)).OrderBy(Function(f) f.LastWriteTime).ToList
         Loop Until colJobs.Count >= 2 OrElse Now > dtmEnd
         Dim objText As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & colJobs(0).FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Assert.Matches("(?m)^\s*A\s+1\s*$", objText.StandardOutput.ReadToEnd())
+        Dim strLines() As String = objText.StandardOutput.ReadToEnd().Split(New String() {vbLf}, StringSplitOptions.None)
+        Assert.Contains("Test run header line", strLines)
+        ' Every cell in full, and the values right-aligned under their headings.
+        Dim strRow As String = strLines.Single(Function(strLine) strLine.StartsWith("Disposable income"))
+        Assert.Matches("^Disposable income +42044699 +43114281 +1069582$", strRow)
+        Assert.Equal(strRow.Length, strLines.Single(Function(strLine) strLine.StartsWith("Item")).Length)
     End Sub
 
 End Class

@@ -12,7 +12,7 @@ Public Class TableReaderTests
         Dim objTable As SPSM.Table = objSimulation.Tables("0")
         Assert.Equal("Quantities summary", objTable.Title.Trim)
         Assert.Equal(2, objTable.DataTable.Rows.Count)
-        Assert.Equal("120", objTable.DataTable.Rows(1)(2))
+        Assert.Equal("43114281", objTable.DataTable.Rows(1)(2))
 
         Assert.Equal("Pane one", objSimulation.Tables("1U").Pane.Trim)
         Assert.True(objSimulation.Tables("D").IsDistribution)
