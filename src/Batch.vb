@@ -179,9 +179,9 @@ Public Class Batch
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         ' CurrentRowIndex is -1 when the grid has no current row (0 under Mono, for an empty grid).
         If grdBatches.CurrentRowIndex <> -1 AndAlso m_dtBatches.Rows.Count > 0 Then
-            ' Mono's Export column keeps the tick it read for the current row's index, then paints
-            ' and commits it into the row that comes there: its edit is ended before rows change.
-            grdBatches.EndEdit(DataGridBoolColumn1, grdBatches.CurrentRowIndex, False)
+            ' Mono's current column keeps what it read for the current row's index (Export's tick, the
+            ' Job's edit box), then paints or commits it there: its edit is ended before rows change.
+            grdBatches.EndEdit(DataGridTableStyle1.GridColumnStyles(grdBatches.CurrentCell.ColumnNumber), grdBatches.CurrentRowIndex, False)
             m_dtBatches.Rows(grdBatches.CurrentRowIndex).Delete()
             ' Removes the Deleted row from Rows so counts and indices stay in step with the grid.
             m_dtBatches.AcceptChanges()
@@ -192,8 +192,8 @@ Public Class Batch
         Try
             If m_dtBatches.Rows.Count > 1 Then
                 If grdBatches.CurrentRowIndex > 0 Then
-                    ' As in btnRemove_Click, for Mono's Export column.
-                    grdBatches.EndEdit(DataGridBoolColumn1, grdBatches.CurrentRowIndex, False)
+                    ' As in btnRemove_Click, for Mono's current column.
+                    grdBatches.EndEdit(DataGridTableStyle1.GridColumnStyles(grdBatches.CurrentCell.ColumnNumber), grdBatches.CurrentRowIndex, False)
                     ' Swaps field values with the row above instead of moving the DataRow.
                     Dim strJob As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Job"), String)
                     Dim blnExportFlag As Boolean = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("ExportFlag"), Boolean)
@@ -211,6 +211,9 @@ Public Class Batch
                     m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Simulation") = strSimulation
 
                     m_dtBatches.AcceptChanges()
+                    ' Mono's grid repaints a changed row only while its list edits that row: the swapped rows are
+                    ' repainted here.
+                    grdBatches.Invalidate()
                 End If
             End If
         Catch ex As Exception
@@ -223,8 +226,8 @@ Public Class Batch
             If m_dtBatches.Rows.Count > 1 Then
                 ' On the last row there is nothing below, so nothing happens.
                 If grdBatches.CurrentRowIndex < m_dtBatches.Rows.Count - 1 Then
-                    ' As in btnRemove_Click, for Mono's Export column.
-                    grdBatches.EndEdit(DataGridBoolColumn1, grdBatches.CurrentRowIndex, False)
+                    ' As in btnRemove_Click, for Mono's current column.
+                    grdBatches.EndEdit(DataGridTableStyle1.GridColumnStyles(grdBatches.CurrentCell.ColumnNumber), grdBatches.CurrentRowIndex, False)
                     Dim strJob As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Job"), String)
                     Dim blnExportFlag As Boolean = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("ExportFlag"), Boolean)
                     Dim strExecutable As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Executable"), String)
@@ -241,6 +244,8 @@ Public Class Batch
                     m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Simulation") = strSimulation
 
                     m_dtBatches.AcceptChanges()
+                    ' As in btnMoveUp_Click.
+                    grdBatches.Invalidate()
                 End If
             End If
         Catch ex As Exception

@@ -503,8 +503,9 @@ Partial Friend Module SPSM
         Dim count As Integer = 0
         Dim leftMargin As Single = ev.MarginBounds.Left
         Dim topMargin As Single = ev.MarginBounds.Top
-        ' Mono draws a printed page's 1/100 inch units as points (1/72 inch): scale them back.
-        If Not IsNothing(Type.GetType("Mono.Runtime")) Then ev.Graphics.ScaleTransform(0.72F, 0.72F)
+        ' Mono draws a printed page's 1/100 inch units as points (1/72 inch): scale them back (set, as
+        ' Mono hands every page the same Graphics, where a multiplied scale would add up).
+        If Not IsNothing(Type.GetType("Mono.Runtime")) Then ev.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0F, 0F, 0.72F, 0F, 0F)
 
         ' Calculate the number of lines per page.
         linesPerPage = ev.MarginBounds.Height / _
@@ -546,7 +547,7 @@ Partial Friend Module SPSM
         Dim topMargin As Single = ev.MarginBounds.Top
         Dim allLines() As String
         ' As in pd_PrintPageFromStream: Mono draws 1/100 inch units as points.
-        If Not IsNothing(Type.GetType("Mono.Runtime")) Then ev.Graphics.ScaleTransform(0.72F, 0.72F)
+        If Not IsNothing(Type.GetType("Mono.Runtime")) Then ev.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0F, 0F, 0.72F, 0F, 0F)
 
         ' Calculate the number of lines per page.
         linesPerPage = ev.MarginBounds.Height / _

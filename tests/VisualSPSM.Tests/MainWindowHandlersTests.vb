@@ -241,7 +241,8 @@ Public Class MainWindowHandlersTests
         m_frmMain.OpenTableForm("0", New Drawing.Point(-1, -1))
         TestEnvironment.AnswerModals(Sub() m_frmMain.mnuFilePrint.PerformClick(), m_colMessages)
 
-        File.WriteAllText(Path.Combine(g_strSimulationDirectory, "run.log"), "Run completed normally." & vbLf)
+        ' Long enough for two pages.
+        File.WriteAllLines(Path.Combine(g_strSimulationDirectory, "run.log"), Enumerable.Range(1, 100).Select(Function(intLine) "Log line " & intLine))
         m_frmMain.OpenViewerFormRichText(g_enuViewerType.Log, Path.Combine(g_strSimulationDirectory, "run.log"), g_strGEN_LOG_VIEWER_TITLE, New Drawing.Point(-1, -1)).Activate()
         TestEnvironment.AnswerModals(Sub() Raise(m_frmMain.tbrToolBar, "OnButtonClick", New ToolBarButtonClickEventArgs(m_frmMain.tbrPrint)), m_colMessages)
         ' A runtime error's message carries its stack trace; a print job without a printer ends in
@@ -267,6 +268,11 @@ Public Class MainWindowHandlersTests
         Dim strRow As String = strLines.Single(Function(strLine) strLine.StartsWith("Disposable income"))
         Assert.Matches("^Disposable income +42044699 +43114281 +1069582$", strRow)
         Assert.Equal(strRow.Length, strLines.Single(Function(strLine) strLine.StartsWith("Item")).Length)
+        ' The log's second page starts where its first does (same margins and text size).
+        Dim objBoxes As Process = Process.Start(New ProcessStartInfo("pdftotext", "-bbox """ & colJobs(1).FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim colFirstWords As List(Of String) = objBoxes.StandardOutput.ReadToEnd().Split(New String() {"<page "}, StringSplitOptions.None).Skip(1).Select(Function(strPage) Text.RegularExpressions.Regex.Match(strPage, "<word xMin=""[\d.]+"" yMin=""[\d.]+"" xMax=""[\d.]+"" yMax=""[\d.]+""").Value).ToList
+        Assert.Equal(2, colFirstWords.Count)
+        Assert.Equal(colFirstWords(0), colFirstWords(1))
     End Sub
 
 End Class
