@@ -177,9 +177,15 @@ Public Class Export
                 p.StartInfo.CreateNoWindow = True
                 p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
-                ' Start does not wait, so the completion message and Close follow right after
-                ' launch.
+                ' Wait for the converter to finish; the completion message and Close follow only
+                ' when it exits with code 0.
                 p.Start()
+                p.WaitForExit()
+                If p.ExitCode <> 0 Then
+                    MessageBox.Show(strFilePrefix.Trim() + " exited with code " + p.ExitCode.ToString(), SPSM.g_strMDI_MESSAGEBOX_TITLE)
+                    p.Dispose()
+                    Exit Sub
+                End If
                 p.Dispose()
                 MessageBox.Show(SPSM.g_strEXP_EXPORT_COMPLETE, SPSM.g_strMDI_MESSAGEBOX_TITLE)
                 Me.Close()
