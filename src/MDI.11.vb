@@ -76,29 +76,6 @@ Partial Public Class MDI
             'save the time
             dtStartTime = System.DateTime.Now
 
-            ' MdiChildren returns an array, so closing forms inside this loop does not disturb the
-            ' iteration.
-            For Each fChild In Me.MdiChildren
-
-                If fChild.Text.IndexOf("Micro") > -1 Then fChild.Close()
-
-                ' Matches titles with "Table" at position 0 or 1. The second space-separated word
-                ' is recorded so the table can be reopened after the run. Example: "Table 1U"
-                ' records "1U". The title must contain a space after "Table", or Split(...)(1)
-                ' throws.
-                If fChild.Text.IndexOf("Table") > -1 And fChild.Text.IndexOf("Table") < 2 Then
-
-                    If strTableList = "" Then
-                        strTableList = fChild.Text.Split(" ".ToCharArray)(1)
-                    Else
-                        strTableList = strTableList & "," & fChild.Text.Split(" ".ToCharArray)(1)
-                    End If
-
-                    fChild.Close()
-
-                End If
-            Next
-
             dtEndTime = System.DateTime.Now
 
             strTimeCalcs &= vbCrLf & "CloseMDI = " & dtEndTime.Subtract(dtStartTime).Milliseconds.ToString
@@ -140,6 +117,29 @@ Partial Public Class MDI
                                     "FR: Unable to Execute", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
+
+                ' MdiChildren returns an array, so closing forms inside this loop does not disturb the
+                ' iteration.
+                For Each fChild In Me.MdiChildren
+
+                    If fChild.Text.IndexOf("Micro") > -1 Then fChild.Close()
+
+                    ' Matches titles with "Table" at position 0 or 1. The second space-separated word
+                    ' is recorded so the table can be reopened after the run. Example: "Table 1U"
+                    ' records "1U". The title must contain a space after "Table", or Split(...)(1)
+                    ' throws.
+                    If fChild.Text.IndexOf("Table") > -1 And fChild.Text.IndexOf("Table") < 2 Then
+
+                        If strTableList = "" Then
+                            strTableList = fChild.Text.Split(" ".ToCharArray)(1)
+                        Else
+                            strTableList = strTableList & "," & fChild.Text.Split(" ".ToCharArray)(1)
+                        End If
+
+                        fChild.Close()
+
+                    End If
+                Next
 
                 RenameOutputFiles()
                 'create the process
@@ -293,7 +293,7 @@ Partial Public Class MDI
                 ' WHEN FiSCaL is not selected (UIFLAG = ON), the variant tax part is set to
                 ' BASE so we can append OUTBASMPR for both FiSCaL and Non-FiSCaL
 
-                If g_strSPSMVersion >= "15.1" Then
+                If Val(g_strSPSMVersion) >= 15.1 Then
                     ' The base file is reread only for version 15.1 and later, with a default of
                     ' Name_B.mpr.
                     If m_objSimulation.ControlParameters("OUTBASMPR").Value.Trim = "" Then
@@ -661,7 +661,7 @@ Partial Public Class MDI
                     If P.Value <> "1" Then Return False
                 End If
 
-                P = m_objSimulation.ControlParameters("IBPREF")
+                P = m_objSimulation.ControlParameters("INPREF")
                 If Not P Is Nothing AndAlso P.Value <> "" Then
                     P = m_objSimulation.ControlParameters("REFFLAG")
                     If P.Value <> "1" Then Return False
