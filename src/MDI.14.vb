@@ -108,6 +108,7 @@ Partial Public Class MDI
                             Else
                                 eParCat = g_enuParameterCategory.VariantTaxTransferParameterDifference
                             End If
+                            frmSelBV2.Dispose()
                     End Select
                     ReadParameterFile(strFilePath, strFileName, m_objSimulation.ControlParameters, eParCat, True)
                     ' The reader keeps its errors until they are cleared. They are copied out and
@@ -372,9 +373,8 @@ Partial Public Class MDI
     ''' their descendants. The recursion goes to the next sibling and to the first child.
     ''' </summary>
     Private Function CountTables(ByVal objNode As TreeNode) As Integer
-        ' Static keeps TtlCount between calls, so recursive calls add to one shared total. Their
-        ' own return values are ignored.
-        Static TtlCount As Integer
+        ' Each call starts at zero and adds the counts returned by its recursive calls.
+        Dim TtlCount As Integer = 0
 
         Try
 
@@ -383,12 +383,12 @@ Partial Public Class MDI
             End If
 
             If objNode.NextNode Is Nothing And Not (objNode.FirstNode Is Nothing) Then
-                CountTables(objNode.FirstNode)
+                TtlCount += CountTables(objNode.FirstNode)
             ElseIf objNode.FirstNode Is Nothing And Not (objNode.NextNode Is Nothing) Then
-                CountTables(objNode.NextNode)
+                TtlCount += CountTables(objNode.NextNode)
             ElseIf Not (objNode.FirstNode Is Nothing) And Not (objNode.NextNode Is Nothing) Then
-                CountTables(objNode.NextNode)
-                CountTables(objNode.FirstNode)
+                TtlCount += CountTables(objNode.NextNode)
+                TtlCount += CountTables(objNode.FirstNode)
             End If
 
             Return TtlCount
@@ -410,10 +410,12 @@ Partial Public Class MDI
 
             If m_objSimulation.TableTree.GetNodeCount(True) = 0 Then
                 MessageBox.Show("No Tables exist. Please create some tables first.")
+                Exit Sub
             End If
 
             If CountTables(m_objSimulation.TableTree) = 0 Then
                 MessageBox.Show("No Tables exist. Please create some tables first.")
+                Exit Sub
             End If
 
             ' Only one goal seeker window is allowed. If a child with either title prefix exists,
