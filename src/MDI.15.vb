@@ -66,11 +66,12 @@ Partial Public Class MDI
                 End If
             End If
 
-            ' This is the only assignment of the result. After an exception, the function returns
-            ' Nothing.
+            ' This is the only assignment of the result outside the handler. After an exception,
+            ' the function returns an empty string.
             GetTopicName = ParmName
         Catch ex As System.Exception
             MessageBox.Show(ex.TargetSite.Name + ": " + ex.Message + Environment.NewLine + ex.StackTrace, g_strRuntimeErrormsg)
+            GetTopicName = ""
         End Try
     End Function
     Private Sub ClearAllTreeNodesHighlighting()
@@ -187,6 +188,8 @@ Partial Public Class MDI
                 Select Case activeParameterEditor.ParameterType
                     Case g_enuParmType.vector, g_enuParmType.table, g_enuParmType.lookup_xy, g_enuParmType.lookup_slope
                         EnableDisableCopyPasteTable(True)
+                    Case Else
+                        EnableDisableCopyPasteTable(False)
                 End Select
 
             Else
