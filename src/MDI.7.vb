@@ -130,20 +130,26 @@ Partial Public Class MDI
                 treBTTParams.BeginUpdate()
                 treCtlParams.BeginUpdate()
                 treTables.BeginUpdate()
-                If LoadMetaData() Then
-                    LoadTreeViews()
-                    cboAllParameters.BeginUpdate()
-                    LoadComboboxes()
-                    ' Hidden parameters are stripped after the trees and combo box are filled,
-                    ' because they remove entries from what was just loaded.
-                    RemoveHiddenParamsFromTreeViews()
-                    RemoveHiddenParamsFromComboBox()
-                    cboAllParameters.EndUpdate()
-                End If
-                treAdjParams.EndUpdate()
-                treBTTParams.EndUpdate()
-                treCtlParams.EndUpdate()
-                treTables.EndUpdate()
+                Try
+                    If LoadMetaData() Then
+                        LoadTreeViews()
+                        cboAllParameters.BeginUpdate()
+                        Try
+                            LoadComboboxes()
+                            ' Hidden parameters are stripped after the trees and combo box are filled,
+                            ' because they remove entries from what was just loaded.
+                            RemoveHiddenParamsFromTreeViews()
+                            RemoveHiddenParamsFromComboBox()
+                        Finally
+                            cboAllParameters.EndUpdate()
+                        End Try
+                    End If
+                Finally
+                    treAdjParams.EndUpdate()
+                    treBTTParams.EndUpdate()
+                    treCtlParams.EndUpdate()
+                    treTables.EndUpdate()
+                End Try
             End If
 
             LoadMetaDataAndParameterTrees = True
@@ -170,7 +176,10 @@ Partial Public Class MDI
         Try
             CreateSimulation = False
             SetStatusBar(g_enuStatusBarPanel.CurrentStatus, g_strSB_LOADING_MESSAGE, g_enuMouseCursors.Wait)
-            LoadMetaDataAndParameterTrees()
+            If Not LoadMetaDataAndParameterTrees() Then
+                CloseSimulation()
+                Exit Function
+            End If
 
             SetStatusBar(g_enuStatusBarPanel.CurrentVersion, g_strSPSMVersion, g_enuMouseCursors.Arrow)
             Me.Cursor = Cursors.WaitCursor
