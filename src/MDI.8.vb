@@ -163,13 +163,11 @@ Partial Public Class MDI
                 'RETURN THE PROPER RESULT.
                 Select Case intResult
                     Case Windows.Forms.DialogResult.OK, Windows.Forms.DialogResult.Yes   'SAVE AND PROCEED. 
+                        ' The action proceeds only if the save or Save As completes.
                         If m_objSimulation.Name = SPSM.g_strMDI_SIM_UNTITLED Then
-                            SaveSimulationAs()
-                        Else : SaveSimulation(SPSM.g_strSimulationDirectory)
+                            Return SaveSimulationAs()
+                        Else : Return SaveSimulation(SPSM.g_strSimulationDirectory)
                         End If
-                        ' The save call's result is not checked, so True is returned even if
-                        ' the save or Save As does not complete.
-                        Return True
 
                     Case Windows.Forms.DialogResult.No   'DON'T SAVE, BUT PROCEED ANYWAY.
                         Return True

@@ -44,6 +44,22 @@ Public Class SimulationTests
         Return frmMain.MdiChildren.OfType(Of ShowTable).FirstOrDefault(Function(f) f.lblTableKey.Text = strKey)
     End Function
 
+    ' Yes to saving the changes at Close, then Save As cancelled: the changed simulation stays open.
+    ' (The question is asked only while the window shows, so it is shown, the splash closed, first.)
+    <Fact>
+    Public Sub CloseWithTheSaveCancelledKeepsTheChangedSimulation()
+        g_strSimulationDirectory = TestEnvironment.NewTemporaryFolder()
+        Dim frmMain As MDI = New MDI
+        g_frmMDI = frmMain
+        TestEnvironment.AnswerModals(Sub() frmMain.Show(), New List(Of String))
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileNewSimulation.PerformClick(), m_colMessages, "", Sub(frm) CType(frm, NewSimulation).btnOK.PerformClick())
+        EditValue(frmMain, frmMain.treVTTParams, frmMain.m_objSimulation.VariantTaxTransferParameters, "CHILDBEN", "1800.00")
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileCloseSimulation.PerformClick(), m_colMessages, Nothing, enuMessageAnswer:=DialogResult.Yes)
+        Assert.Equal({g_strMDI_SAVE_PENDING}, m_colMessages)
+        Assert.Equal("1800.00", frmMain.m_objSimulation.VariantTaxTransferParameters("CHILDBEN").Value.Trim)
+        Assert.NotEmpty(frmMain.MdiChildren)
+    End Sub
+
     <Fact>
     Public Sub SaveAsWritesTheFilesAndOpenBringsTheSimulationBack()
         Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)

@@ -50,9 +50,10 @@ Friend Module TestEnvironment
     End Function
 
     ' Runs action while a timer answers every modal window: a message box is noted in colMessages and
-    ' closed, a file dialog gets the name strFile, any other window goes to answerForm, or is noted by
-    ' type and closed.
-    Friend Sub AnswerModals(ByVal action As Action, ByVal colMessages As List(Of String), Optional ByVal strFile As String = "", Optional ByVal answerForm As Action(Of Form) = Nothing)
+    ' closed (or given the answer enuMessageAnswer), a file dialog gets the name strFile (or is
+    ' cancelled when it is Nothing), any other window goes to answerForm, or is noted by type and
+    ' closed.
+    Friend Sub AnswerModals(ByVal action As Action, ByVal colMessages As List(Of String), Optional ByVal strFile As String = "", Optional ByVal answerForm As Action(Of Form) = Nothing, Optional ByVal enuMessageAnswer As DialogResult = DialogResult.None)
         Dim tmrAnswer As New Timer With {.Interval = 200}
         AddHandler tmrAnswer.Tick, Sub()
                                        For Each frm As Form In Application.OpenForms
@@ -61,9 +62,14 @@ Friend Module TestEnvironment
                                            Dim fldOwner As FieldInfo = frm.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
                                            If fldText IsNot Nothing Then
                                                colMessages.Add(CStr(fldText.GetValue(frm)))
-                                               frm.Close()
+                                               If enuMessageAnswer = DialogResult.None Then frm.Close() Else frm.DialogResult = enuMessageAnswer
                                            ElseIf fldOwner IsNot Nothing AndAlso TypeOf fldOwner.GetValue(frm) Is FileDialog Then
                                                Dim objDialog As Object = fldOwner.GetValue(frm)
+                                               ' No file: the dialog is cancelled.
+                                               If strFile Is Nothing Then
+                                                   CType(GetType(FileDialog).GetField("cancelButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objDialog), Button).PerformClick()
+                                                   Exit For
+                                               End If
                                                Dim cboName As ComboBox = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objDialog), ComboBox)
                                                cboName.Text = strFile
                                                CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objDialog), Button).PerformClick()
