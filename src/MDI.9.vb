@@ -362,6 +362,7 @@ Partial Public Class MDI
         strITP = DirectCast(New String() {"INPAPR", _
                                        "INPVARMPR", _
                                        "INPBASMPR", _
+                                       "OUTBASMPR", _
                                        "OUTCPR", _
                                        "OUTAPR", _
                                        "OUTVARMPR", _
@@ -500,7 +501,7 @@ Partial Public Class MDI
             strSaveDialogFilter = g_strDIALOG_CPR_FILTER & "|" & g_strDIALOG_APR_FILTER & "|" & g_strDIALOG_MPR_FILTER
             Me.frmSaveSimAsFileDialog.Filter = strSaveDialogFilter
 
-            Me.frmOpenSimFileDialog.FileName = ""
+            Me.frmSaveSimAsFileDialog.FileName = ""
             ' The dialog only starts in the simulation directory. The write and the validator use
             ' whatever directory the user picks.
             Me.frmSaveSimAsFileDialog.InitialDirectory = g_strSimulationDirectory
