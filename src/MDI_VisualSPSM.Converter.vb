@@ -368,6 +368,10 @@ Public Class Converter
                         CloseSimulation(Sim)
                         Exit Function
                     End If
+                Else
+                    System.Windows.Forms.MessageBox.Show(SPSM.g_strMDI_INCOMPATIBLE_CTL_PARAM_FILE, SPSM.g_strMDI_MESSAGEBOX_TITLE)
+                    CloseSimulation(Sim)
+                    Exit Function
                 End If
             Else
                 System.Windows.Forms.MessageBox.Show(SPSM.g_strGEN_PARAMETER_FILE_NOT_FOUND, SPSM.g_strMDI_MESSAGEBOX_TITLE)
@@ -482,13 +486,16 @@ Public Class Converter
             ' Untitled means the simulation was opened from g_strSPSDPath, so it needs a new path
             ' before saving.
             If m_SimToConvert.Name = SPSM.g_strMDI_SIM_UNTITLED Then
-                If SaveSimulationAs("TEST", m_SimToConvert) Then
+                Dim diaSaveFileDialog As New SaveFileDialog
+                diaSaveFileDialog.InitialDirectory = SPSM.g_strSimulationDirectory
+                diaSaveFileDialog.Filter = SPSM.g_strDIALOG_CPR_FILTER
+                If diaSaveFileDialog.ShowDialog() = DialogResult.OK AndAlso SaveSimulationAs(diaSaveFileDialog.FileName, m_SimToConvert) Then
                     '   Save successfull, set status so that a save will not be automatically triggered
                     '   when the list of recent files is populated.
                     m_blnUnsavedChanges = False
                 End If
             Else
-                If SaveSimulation(SPSM.g_strSimulationDirectory, "TEST", m_SimToConvert) Then
+                If SaveSimulation(SPSM.g_strSimulationDirectory, m_SimToConvert.Name, m_SimToConvert) Then
                     '   Save successfull, set status so that a save will not be automatically triggered
                     '   when the list of recent files is populated.
                     m_blnUnsavedChanges = False
@@ -567,6 +574,8 @@ Public Class Converter
             Sim.Name = strSavedSimName
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & System.Environment.NewLine & ex.StackTrace, SPSM.g_strRuntimeErrormsg)
+        Finally
+            pProcess.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -599,7 +608,7 @@ Public Class Converter
                 .ControlParameters("OUTASC").Value = .Name & ".prn"
                 .ControlParameters("OUTTBL").Value = .Name & ".tbl"
             End With
-            SaveSimulationAs = SaveSimulation(strPath, "TEST", Sim)
+            SaveSimulationAs = SaveSimulation(strPath, Sim.Name, Sim)
             If SaveSimulationAs Then
                 ' The simulation directory changes only when the save succeeded.
                 SetSimulationDirectory(strPath)
@@ -649,7 +658,8 @@ Public Class Converter
             'Run compparam
             pProcess = New Process()
             pProcess.StartInfo.FileName = SPSM.g_strSPSMWin32Path & "\" & SPSM.g_strCompparmExecutable
-            pProcess.StartInfo.Arguments = BuildCompparmCommand(strPath, strFileName, enuCategory)
+            strPath = GetPath(Path.GetFullPath(strFileName))
+            pProcess.StartInfo.Arguments = BuildCompparmCommand(strPath, GetFileName(strFileName), enuCategory)
             pProcess.StartInfo.UseShellExecute = False
             pProcess.StartInfo.RedirectStandardOutput = True
             pProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -764,8 +774,11 @@ Public Class Converter
                 Case SPSMUPG.g_enuParameterCategory.VariantTaxTransferParameter
                     strVersionFile = m_SimToConvert.VariantTaxTransferParameters("MPRSFILE").Value
             End Select
-            ' The version file is unquoted, so it reaches compparm as one argument only if it has
-            ' no spaces. For a category not listed above it is Nothing and concatenates as "".
+            ' The version file is quoted, so it reaches compparm as one argument. For a category
+            ' not listed above it is Nothing and concatenates as "".
+            If Not String.IsNullOrEmpty(strVersionFile) Then
+                strVersionFile = """" & strVersionFile.Replace("""", "") & """"
+            End If
             strReturnVal = " -i " & strVersionFile & " """ & strPath & "\" & strFileName & """"
             BuildCompparmCommand = strReturnVal
         Catch ex As Exception
