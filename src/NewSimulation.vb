@@ -16,10 +16,10 @@ Public Class NewSimulation
 	
 	Private m_strPath As String
 	''' <summary>
-	''' Matches stems ending in "ba" plus two digits, optionally followed by "_" and two more
+	''' Matches stems that are "ba" plus two digits, optionally followed by "_" and two more
 	''' digits, such as "ba05" or "ba05_01".
 	''' </summary>
-	Private g_regexDefaultSimulationFilenameStem As New System.Text.RegularExpressions.Regex("ba[0-9][0-9]$|ba[0-9][0-9]_[0-9][0-9]$")
+	Private g_regexDefaultSimulationFilenameStem As New System.Text.RegularExpressions.Regex("^ba[0-9][0-9]$|^ba[0-9][0-9]_[0-9][0-9]$")
 	Private strTempGlassBoxEXELocation As String
 	
 	Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
@@ -83,9 +83,9 @@ Public Class NewSimulation
       Loop
       If cboFileName.Items.Count > 0 Then cboFileName.SelectedIndex = 0
       strBaseYear = g_BaseYear
-      ' FindString returns -1 when no item starts with the base year, which clears the selection
-      ' made on the line above.
-      cboFileName.SelectedIndex = cboFileName.FindString(strBaseYear)
+      ' FindString returns -1 when no item starts with the base year; the selection made on the
+      ' line above is then kept.
+      If cboFileName.FindString(strBaseYear) >= 0 Then cboFileName.SelectedIndex = cboFileName.FindString(strBaseYear)
     Catch ex As Exception
       ' Errors are shown and swallowed, so the caller continues with whatever was listed so far.
       MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & Environment.NewLine & ex.StackTrace, g_strRuntimeErrormsg, MessageBoxButtons.OK)
