@@ -174,16 +174,16 @@ Public Class Options
                 End If
             End If
 
-            ' This runs whenever a path is present, even if chkGlassBox is unchecked. A path
-            ' loaded at startup can be present while the box is unchecked.
-            If txtGlassBoxLocation.Text.Trim <> "" Then
+            ' This runs only when chkGlassBox is checked. A path loaded at startup can be present
+            ' while the box is unchecked.
+            If chkGlassBox.Checked AndAlso txtGlassBoxLocation.Text.Trim <> "" Then
                 Dim blnResults As Boolean = True
                 Dim strGlassBoxEXEFileName As String = Path.GetFileName(txtGlassBoxLocation.Text.Trim)
                 Dim strGlassBoxEXEPath As String = Path.GetDirectoryName(txtGlassBoxLocation.Text.Trim)
                 ' For example, "model.exe" gives "modelEN.xml" here and "modelFR.xml" on the next
                 ' line. Both are looked for in the executable's folder.
-                Dim strGlassBoxEXEMetaDataFileNameEN As String = strGlassBoxEXEFileName.Replace(".exe", "EN.xml")
-                Dim strGlassBoxEXEMetaDataFileNameFR As String = strGlassBoxEXEFileName.Replace(".exe", "FR.xml")
+                Dim strGlassBoxEXEMetaDataFileNameEN As String = Replace(strGlassBoxEXEFileName, ".exe", "EN.xml", 1, -1, CompareMethod.Text)
+                Dim strGlassBoxEXEMetaDataFileNameFR As String = Replace(strGlassBoxEXEFileName, ".exe", "FR.xml", 1, -1, CompareMethod.Text)
 
                 'If any of the metadata file is not present then create both metadata files again
                 If File.Exists(strGlassBoxEXEPath & "\" & strGlassBoxEXEMetaDataFileNameEN) = False Then
