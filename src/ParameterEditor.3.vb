@@ -368,8 +368,8 @@ Partial Public Class ParameterEditor
         Try
             ' This suppresses the TextChanged, Validating and grid change handlers while Load sets
             ' controls up. Programmatic assignments during setup then push nothing onto the undo
-            ' stack. It is reset only after RedrawForm, so a layout change there cannot count as
-            ' an edit.
+            ' stack. On success it is reset only after RedrawForm, so a layout change there cannot
+            ' count as an edit.
             m_blnNoValidation = True
 
             'If m_objParameter is nothing, then it is likely that the member variables (m_strParmName) are not initialized
@@ -506,6 +506,7 @@ Partial Public Class ParameterEditor
                 grdValues.ColumnHeadersVisible = False
             End If
         Catch excRuntime As Exception
+            m_blnNoValidation = False
             MessageBox.Show _
                  (excRuntime.TargetSite.Name & ": " & excRuntime.Message & Environment.NewLine & _
                      excRuntime.StackTrace, g_strRuntimeErrormsg, MessageBoxButtons.OK)
