@@ -83,7 +83,7 @@ Partial Public Class ParameterEditor
             End Select
 
             If blnIsValid Then
-                If e.ProposedValue IsNot e.Row(e.Column) Then
+                If Not Object.Equals(e.ProposedValue, e.Row(e.Column)) Then
                     If (m_objParameter.ParmType = SPSM.g_enuParmType.lookup_xy) And (Not e.Column.ColumnName.Equals("Slope")) Then
                         ' Any edit of a lookup_xy cell outside the Slope column sets column 2 of
                         ' that row to "(?)". The column is unlocked only for this write, and
@@ -169,7 +169,7 @@ Partial Public Class ParameterEditor
             ' The undo toolbar button is disabled only when no ParameterEditor child is counted.
             intCounter = 0
             For Each frmCurrent In SPSM.g_frmMDI.MdiChildren
-                If TypeOf (frmCurrent) Is ParameterEditor Then
+                If TypeOf (frmCurrent) Is ParameterEditor AndAlso (frmCurrent IsNot Me OrElse e.Cancel) Then
                     intCounter = intCounter + 1
                 End If
             Next
@@ -277,8 +277,10 @@ Partial Public Class ParameterEditor
                             txtNewValue.Text = m_objParameter.Value
                         End If
                     End If
-                    m_strPreviousValue = m_objParameter.Value
-                    MarkAsChanged()
+                    If m_strPreviousValue <> m_objParameter.Value Then
+                        m_strPreviousValue = m_objParameter.Value
+                        MarkAsChanged()
+                    End If
                 Case SPSM.g_enuParmType.unknown
                 Case Else
             End Select
@@ -357,8 +359,10 @@ Partial Public Class ParameterEditor
                             txtNewValue.Text = m_objParameter.Value
                         End If
                     End If
-                    m_strPreviousValue = m_objParameter.Value
-                    MarkAsChanged()
+                    If m_strPreviousValue <> m_objParameter.Value Then
+                        m_strPreviousValue = m_objParameter.Value
+                        MarkAsChanged()
+                    End If
                 Case SPSM.g_enuParmType.unknown
                 Case Else
             End Select
