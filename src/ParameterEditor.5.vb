@@ -365,9 +365,10 @@ Partial Public Class ParameterEditor
     ''' column in datatable.
     ''' </remarks>
     Private Sub SizeColumnToFitContent(ByVal col As Integer, ByVal MinWidth As Integer)
+        Dim objGraphic As Graphics = Nothing
         Try
             'Create a graphics objects
-            Dim objGraphic As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
+            objGraphic = System.Drawing.Graphics.FromHwnd(Me.Handle)
 
             'Maximum column width allowed
             Dim intMaxColumnWidth As Integer = 250
@@ -433,6 +434,8 @@ Partial Public Class ParameterEditor
         Catch ex As Exception
             MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & System.Environment.NewLine _
                                            & ex.StackTrace, g_strRuntimeErrormsg, MessageBoxButtons.OK)
+        Finally
+            If objGraphic IsNot Nothing Then objGraphic.Dispose()
         End Try
     End Sub
 
@@ -469,7 +472,11 @@ Partial Public Class ParameterEditor
                     If row.RowState = DataRowState.Detached Then   'Add new row
                         For Each objColumn As DataColumn In m_dtValue.Columns
                             Try
-                                strValues += "," & CStr(row(objColumn))   'If it columns do not match it will generate an error
+                                If strValues.Length = 0 Then
+                                    strValues = CStr(row(objColumn))   'If it columns do not match it will generate an error
+                                Else
+                                    strValues += "," & CStr(row(objColumn))   'If it columns do not match it will generate an error
+                                End If
                             Catch ex As Exception
                                 'Exit for means no data values.
                                 Exit For
@@ -479,9 +486,9 @@ Partial Public Class ParameterEditor
 
                 Case SPSM.g_enuParmType.table, SPSM.g_enuParmType.lookup_xy, SPSM.g_enuParmType.lookup_slope
 
-                    ' The first column is skipped as a row header only when RowClass is
-                    ' non-empty.
-                    If m_objParameter.RowClass <> "" Then
+                    ' The first column is skipped as a row header only when the table was
+                    ' built with a row-header column.
+                    If m_blnHasRowHeader Then
                         blnCalculateRowHeader = True
                     Else
                         blnCalculateRowHeader = False
@@ -515,6 +522,7 @@ Partial Public Class ParameterEditor
                     'add new row to the end of table
                     If (row.RowState = DataRowState.Detached) Then   'Add new row
                         For Each objColumn As DataColumn In m_dtValue.Columns
+                            If blnCalculateRowHeader AndAlso objColumn.Ordinal = 0 Then Continue For
                             Try
                                 If (row(objColumn) Is DBNull.Value) Then
                                     strColumnValue = "0"
