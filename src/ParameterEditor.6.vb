@@ -25,7 +25,7 @@ Partial Public Class ParameterEditor
                 For Each objRow In dt.Rows
                     strData = String.Empty
                     For Each objColumn In dt.Columns
-                        If Not TypeOf CObj(objColumn.DataType) Is System.Guid And Not TypeOf CObj(objColumn.DataType) Is System.Byte() Then
+                        If Not objColumn.DataType Is GetType(System.Guid) And Not objColumn.DataType Is GetType(System.Byte()) Then
                             If (Not System.Convert.IsDBNull(objRow.Item(objColumn.ColumnName))) Then
                                 strValues += (strData & objRow.Item(objColumn.ColumnName).ToString())
                                 strData = vbTab
@@ -91,16 +91,15 @@ Partial Public Class ParameterEditor
                     End If
 
                     For Each objColumn In dt.Columns
-                        ' The separator is empty only at the very start of the text or right after
-                        ' a row's ';'.
-                        If strValues.Trim = "" OrElse strValues.EndsWith(";") Then
+                        ' The separator is empty only for the first column of each row.
+                        If objColumn.Ordinal = 0 Then
                             strData = ""
                         Else
                             strData = ","
                         End If
 
                         If blnUsesCommaForFirstColumn = False Then
-                            If Not TypeOf CObj(objColumn.DataType) Is System.Guid And Not TypeOf CObj(objColumn.DataType) Is System.Byte() Then
+                            If Not objColumn.DataType Is GetType(System.Guid) And Not objColumn.DataType Is GetType(System.Byte()) Then
                                 If (Not System.Convert.IsDBNull(objRow.Item(objColumn.ColumnName))) Then
                                     strValues += (strData & objRow.Item(objColumn.ColumnName).ToString())
                                 Else
@@ -116,7 +115,7 @@ Partial Public Class ParameterEditor
                             If objColumn.Ordinal <> 0 Then
                                 '--- so, if the value is blank, don't add it to the
                                 '    string, it assumes the value is 0
-                                If Not TypeOf CObj(objColumn.DataType) Is System.Guid And Not TypeOf CObj(objColumn.DataType) Is System.Byte() Then
+                                If Not objColumn.DataType Is GetType(System.Guid) And Not objColumn.DataType Is GetType(System.Byte()) Then
                                     If (Not System.Convert.IsDBNull(objRow.Item(objColumn.ColumnName))) Then
                                         If strValues <> "" AndAlso Not strValues.EndsWith(";") Then
                                             strValues += strData & objRow.Item(objColumn.ColumnName).ToString()
@@ -203,23 +202,13 @@ Partial Public Class ParameterEditor
                     'Parse the row
                     row = value.Split(CChar(""""))
 
-                    ' Three or more parts mean at least two double quotes, and the first quoted
-                    ' field may hold commas. Example: "a,b",1,2 keeps "a,b" with its quotes as
-                    ' cell 0, splits 1,2 as usual, and writes cell 0 over the placeholder field.
+                    ' Three or more parts mean at least two double quotes, and quoted fields may
+                    ' hold commas. Example: 1,"a,b",2 keeps "a,b" with its quotes as one cell and
+                    ' splits the rest at commas.
                     If row.GetUpperBound(0) >= 2 Then
                         'This is a double quote delimit from ACCESS2000
                         'Break apart the row
-                        ColCount = InStr(value, """")
-                        If ColCount >= 0 Then
-                            ColCount = InStr(ColCount + 1, value, """")
-                            sDelimitBack = Mid(value, 1, ColCount).Trim
-                            ' ColCount is the 1-based position of the closing quote; +2 skips that
-                            ' quote and the comma after it.
-                            value = Mid(value, ColCount + 2)
-                            value = "boober," & value
-                            row = value.Split(",".ToCharArray)
-                            row.SetValue(sDelimitBack, 0)
-                        End If
+                        row = SplitCsvLine(value)
                     Else
                         'Parse the normal way
                         row = value.Split(",".ToCharArray())
@@ -270,6 +259,28 @@ Partial Public Class ParameterEditor
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Splits a CSV line at the commas outside double quotes. Each field keeps its quotes.
+    ''' </summary>
+    Private Function SplitCsvLine(ByVal value As String) As String()
+        Dim colFields As New System.Collections.Generic.List(Of String)
+        Dim sbField As New StringBuilder
+        Dim blnInQuotes As Boolean = False
+        For Each chrValue As Char In value
+            If chrValue = """"c Then
+                blnInQuotes = Not blnInQuotes
+                sbField.Append(chrValue)
+            ElseIf chrValue = ","c AndAlso Not blnInQuotes Then
+                colFields.Add(sbField.ToString)
+                sbField.Length = 0
+            Else
+                sbField.Append(chrValue)
+            End If
+        Next
+        colFields.Add(sbField.ToString)
+        Return colFields.ToArray()
+    End Function
 
     Public Sub CopyTable(ByVal FromDataTable As DataTable)
         'copies the values IN the cells from the datatable passed in into the datagrid on the screen!
@@ -395,7 +406,7 @@ Partial Public Class ParameterEditor
 
                     For Each objrow As DataRow In dt.Rows
                         For Each objcol As DataColumn In dt.Columns
-                            If Not TypeOf CObj(objcol.DataType) Is System.Guid And Not TypeOf CObj(objcol.DataType) Is System.Byte() Then
+                            If Not objcol.DataType Is GetType(System.Guid) And Not objcol.DataType Is GetType(System.Byte()) Then
                                 'Append to existing value.
                                 If Not (objcol.ReadOnly = True And objcol.Ordinal = 0) Then
                                     ' Null cells are left out with no empty slot, so a row with
