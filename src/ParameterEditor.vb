@@ -199,6 +199,9 @@ Partial Public Class ParameterEditor
          End If
       Else
          If Me.txtSource.Text = "" Then
+            Me.lblSourcelbl.Visible = False
+            Me.txtSource.Visible = False
+
             Me.txtNewValue.Height = txtNewValue.Height + txtSource.Size.Height + 16
             Me.grdValues.Height = grdValues.Height + txtSource.Size.Height + 16
             Me.btnDeleteRow.Top = Me.grdValues.Top + Me.grdValues.Height + 16
@@ -214,7 +217,7 @@ Partial Public Class ParameterEditor
 
          Case SPSM.g_enuParameterCategory.ControlParameter
             Me.Icon = SPSM.GetEmbeddedIcon(SPSM.g_strControlParameterIcon)
-            If SPSM.g_strInterfaceLanguage.ToUpper = "EN" Then
+            If SPSM.g_strInterfaceLanguage.Trim.ToUpper = "EN" Then
                   lblValues.Text = "Control Parameter Value:"
             Else
                   lblValues.Text = "Valeur du paramètre de commande :"
@@ -223,7 +226,7 @@ Partial Public Class ParameterEditor
 
          Case SPSM.g_enuParameterCategory.AdjustmentParameter
             Me.Icon = SPSM.GetEmbeddedIcon(SPSM.g_strAdjustmentParameterIcon)
-            If SPSM.g_strInterfaceLanguage.ToUpper = "EN" Then
+            If SPSM.g_strInterfaceLanguage.Trim.ToUpper = "EN" Then
                   lblValues.Text = "Adjustment Parameter Value:"
             Else
                   lblValues.Text = "Valeur du paramètre d'ajustement :"
@@ -231,7 +234,7 @@ Partial Public Class ParameterEditor
 
          Case SPSM.g_enuParameterCategory.BaseTaxTransferParameter
             Me.Icon = SPSM.GetEmbeddedIcon(SPSM.g_strBTTParameterIcon)
-            If SPSM.g_strInterfaceLanguage.ToUpper = "EN" Then
+            If SPSM.g_strInterfaceLanguage.Trim.ToUpper = "EN" Then
                   lblValues.Text = "Base Tax/Transfer Parameter Value:"
             Else
                   lblValues.Text = "Valeur du paramètre d'impôts transferts - base :"
@@ -239,7 +242,7 @@ Partial Public Class ParameterEditor
 
          Case SPSM.g_enuParameterCategory.VariantTaxTransferParameter
             Me.Icon = SPSM.GetEmbeddedIcon(SPSM.g_strVTTParameterIcon)
-            If SPSM.g_strInterfaceLanguage.ToUpper = "EN" Then
+            If SPSM.g_strInterfaceLanguage.Trim.ToUpper = "EN" Then
                   lblValues.Text = "Variant Tax/Transfer Parameter Value:"
             Else
                   lblValues.Text = "Valeur du paramètre d'impôts transferts - variante :"
