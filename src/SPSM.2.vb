@@ -690,7 +690,7 @@ Partial Module SPSM
                 If .KeyCode = Keys.Tab Then Exit Sub
                 If .KeyCode = Keys.CapsLock Then Exit Sub
                 If .KeyCode = Keys.LWin Then Exit Sub
-                If .KeyCode = Keys.Control Then Exit Sub
+                If .KeyCode = Keys.ControlKey Then Exit Sub
                 If .KeyCode = Keys.Escape Then Exit Sub
                 If .KeyCode = Keys.F1 Then Exit Sub
                 If .KeyCode = Keys.F2 Then Exit Sub
@@ -828,7 +828,7 @@ Partial Module SPSM
                 If e.KeyCode = Keys.Tab Then Exit Sub
                 If e.KeyCode = Keys.CapsLock Then Exit Sub
                 If e.KeyCode = Keys.LWin Then Exit Sub
-                If e.KeyCode = Keys.Control Then Exit Sub
+                If e.KeyCode = Keys.ControlKey Then Exit Sub
                 If e.KeyCode = Keys.Escape Then Exit Sub
                 If e.KeyCode = Keys.F1 Then Exit Sub
                 If e.KeyCode = Keys.F2 Then Exit Sub
