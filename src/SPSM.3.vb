@@ -565,7 +565,7 @@ Partial Module SPSM
         ''' </summary>
         Public Shared Function GetScalarParameterValueFromFile(ByVal strFilePath As String, ByVal strFileName As String, ByVal strParameterName As String) As String
 
-            Dim prevBlnBufferFlag As Boolean
+            Dim prevBlnBufferFlag As Boolean = m_blnBufferFlag
 
             Try
 
