@@ -101,7 +101,7 @@ Partial Friend Module SPSM
                                         If parmParameter.Update.Length > 0 Then
                                             sw.WriteLine("                                  # Update: " & parmParameter.Update)
                                         End If
-                                    Case "CPRDESC", "APRDESC", "CRPDESCE", "CPRDESCF", "APRDESCE", "APRDESCF"
+                                    Case "CPRDESC", "APRDESC", "CPRDESCE", "CPRDESCF", "APRDESCE", "APRDESCF"
                                         ' Description entries put the value right after the name
                                         ' and write no label.
                                         strLine = parmParameter.Name.PadRight(12, " ") & _
@@ -408,7 +408,7 @@ Partial Friend Module SPSM
         ''' </summary>
         Friend Property Hidden As Boolean
             Get
-                If strHidden.ToUpper = "TRUE" Or strHidden = "1" Then
+                If UCase(strHidden) = "TRUE" Or strHidden = "1" Then
                     Return True
                 Else
                     Return False
