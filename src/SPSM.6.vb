@@ -73,6 +73,7 @@ Partial Module SPSM
 
                 'reset EOF
                 m_EOF = False
+                CurrentLine = Nothing
 
                 'See if it already exists...
                 If File.Exists(strFilePath & "\" & strFileName) Then
@@ -136,6 +137,7 @@ Partial Module SPSM
                         strTableType = "Distribution"
                         ' A distribution report takes every remaining line of the file as its pane
                         ' text, so it is always the last table read. Its number is "D".
+                        m_dt = Nothing
                         strTablePane = ReadDistribution()
                 End Select
 
@@ -196,13 +198,13 @@ Partial Module SPSM
                 '+-------------------------------+---------------+------------------+---------------+
                 '| Marched | 2009871 | 1669211 | 2014773 |
                 '| |
-                While CurrentLine.StartsWith("+") = False
+                While CurrentLine.StartsWith("+") = False AndAlso m_EOF = False
                     GetNextLine()
                 End While
 
                 'Get all the data at once.
                 strTempTableEntries = GetNextLine()
-                While GetNextLine.StartsWith("+") = False
+                While GetNextLine.StartsWith("+") = False AndAlso m_EOF = False
                     ' Rows are joined with form feeds, which GetNextLine has already stripped from
                     ' every line, so the Split below returns exactly the lines read.
                     strTempTableEntries += vbFormFeed & CurrentLine
@@ -321,6 +323,7 @@ Partial Module SPSM
                         End If
                     End If
                     GetNextLine()
+                    If m_EOF = True Then Exit Do
                     blnMultiLineHeader = (CurrentLine.Trim.StartsWith(m_strWordTable) = True Or CurrentLine.Trim.StartsWith("Table") = True)
                     blnDistribution = (CurrentLine.Trim.StartsWith(m_strWordDistribution) = True)
                 Loop
