@@ -529,7 +529,7 @@ Partial Friend Module SPSM
         End While
 
         ' If more lines exist, print another page.
-        If (line IsNot Nothing) Then
+        If (line IsNot Nothing AndAlso m_streamToPrint.Peek() <> -1) Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
@@ -562,17 +562,17 @@ Partial Friend Module SPSM
             line = allLines(count)
             ' Each drawn line is cut from the front of m_textToPrint together with its CR, so the
             ' next PrintPage call re-splits only the unprinted remainder.
-            m_textToPrint = m_textToPrint.Remove(0, line.Length + 1)
+            m_textToPrint = m_textToPrint.Remove(0, Math.Min(line.Length + 1, m_textToPrint.Length))
             yPos = topMargin + count * m_printFont.GetHeight(ev.Graphics)
             ev.Graphics.DrawString(line, m_printFont, _
                System.Drawing.Brushes.Black, leftMargin, _
                yPos, New StringFormat())
             count = count + CInt(1)
 
-            ' Stopping at allLines.Length - 1 keeps allLines(count) inside the array. For example,
-            ' "a" CR "b" CR splits into three items, "a", "b" and "", and only "a" and "b" are
-            ' drawn.
-            If count >= (allLines.Length - 1) Then
+            ' Stopping once the text is used up, or at allLines.Length, keeps allLines(count) inside
+            ' the array. For example, "a" CR "b" CR splits into three items, "a", "b" and "", and
+            ' only "a" and "b" are drawn.
+            If count >= allLines.Length OrElse m_textToPrint.Length = 0 Then
                 Exit While
             End If
 
@@ -596,11 +596,14 @@ Partial Friend Module SPSM
                StreamReader(strFilePath)
             Try
                 m_printFont = New Font("Courier New", 10)
-                Dim pd As New System.Drawing.Printing.PrintDocument()
-                AddHandler pd.PrintPage, AddressOf pd_PrintPageFromStream
-                ' pd.Print raises PrintPage for every page before it returns, so closing the
-                ' stream in the Finally does not cut a job short.
-                pd.Print()
+                Using m_printFont
+                    Using pd As New System.Drawing.Printing.PrintDocument()
+                        AddHandler pd.PrintPage, AddressOf pd_PrintPageFromStream
+                        ' pd.Print raises PrintPage for every page before it returns, so closing the
+                        ' stream in the Finally does not cut a job short.
+                        pd.Print()
+                    End Using
+                End Using
             Finally
                 m_streamToPrint.Close()
             End Try
@@ -623,9 +626,12 @@ Partial Friend Module SPSM
             m_textToPrint = m_textToPrint.Replace(strReturnLine, Convert.ToChar(Keys.Enter))
 
             m_printFont = New Font("Courier New", 10)
-            Dim pd As New System.Drawing.Printing.PrintDocument()
-            AddHandler pd.PrintPage, AddressOf pd_PrintPageFromText
-            pd.Print()
+            Using m_printFont
+                Using pd As New System.Drawing.Printing.PrintDocument()
+                    AddHandler pd.PrintPage, AddressOf pd_PrintPageFromText
+                    pd.Print()
+                End Using
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -657,20 +663,21 @@ Partial Friend Module SPSM
 
     ''' <summary>
     ''' strIconFile is a manifest resource name, namespace plus file name, as in the g_str...Icon
-    ''' fields. An unknown name gives a Nothing stream, and Image.FromStream then throws, and that
+    ''' fields. An unknown name gives a Nothing stream, and New Icon then throws, and that
     ''' exception is passed on to the caller.
     ''' </summary>
     Friend Function GetEmbeddedIcon(ByVal strIconFile As String) As Icon
         Try
-            Dim bmpThis As Bitmap
             Dim executingAssembly As Assembly
 
             ' The assembly is loaded from the running executable's path, so the icons must be
             ' embedded in the main program file.
             executingAssembly = Assembly.LoadFrom(Application.ExecutablePath)
-            Dim icoStream As Stream = executingAssembly.GetManifestResourceStream(strIconFile)
-            bmpThis = CType(Image.FromStream(icoStream), System.Drawing.Bitmap)
-            Dim ico As Icon = System.Drawing.Icon.FromHandle(bmpThis.GetHicon)
+            Dim ico As Icon
+            ' The icon read from the stream owns its handle, so nothing native is left to release.
+            Using icoStream As Stream = executingAssembly.GetManifestResourceStream(strIconFile)
+                ico = New Icon(icoStream)
+            End Using
             Return ico
         Catch ex As Exception
             Throw
