@@ -967,9 +967,13 @@ Partial Module SPSM
                     If Parm.DataType.Trim.ToUpper = "INT" Then
                         'Perform some validator magicks here
                         Dim Valid As New ParameterValidator
-                        ' Messages that ValidInteger sets stay on this new Valid instance and are
-                        ' not copied to Me, unlike in the DOUBLE branch below.
+                        ' Messages that ValidInteger sets are copied to Me on failure, as in the
+                        ' DOUBLE branch below.
                         blnRetVal = Valid.ValidInteger(Parm, strParmVal, CType(Parm.Width0, Integer), CType(Parm.Prec0, Integer))
+                        If blnRetVal = False Then
+                            m_errMsg = Valid.ErrorMessage
+                            m_errMsgHdr = Valid.ErrorMessageHeader
+                        End If
                     ElseIf Parm.DataType.Trim.ToUpper = "STRING" Then
 
                         Dim testLength As Integer = CType(Parm.Cols, Integer)
