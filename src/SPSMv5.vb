@@ -181,10 +181,10 @@ Partial Module SPSM
             ' Worked example: with a 15-pixel menu font the item is 21 pixels high, leaving 3
             ' pixels above and below the 16-pixel icon.
             e.ItemHeight = font.Height + 6
-            ' The width adds the 16-pixel icon and a 5-pixel margin to the text. The text is
-            ' measured with the same StringFormat used for drawing, so the ampersand and tab
-            ' handling match.
-            e.ItemWidth = CInt(e.Graphics.MeasureString(Text, font, 1000, sf).Width) + imageWidth + 5
+            ' The width adds the 16-pixel icon and the 10-pixel gap used when drawing to the text.
+            ' The text is measured with the same StringFormat used for drawing, so the ampersand
+            ' and tab handling match.
+            e.ItemWidth = CInt(e.Graphics.MeasureString(Text, font, 1000, sf).Width) + imageWidth + 10
             sf.Dispose()
         End Sub
 
@@ -208,7 +208,9 @@ Partial Module SPSM
                 r.Y = e.Bounds.Top + 3
                 r.Height = imageHeight
                 r.Width = imageWidth
-                e.Graphics.DrawImage(icon.ToBitmap, r)
+                Using bmp As Bitmap = icon.ToBitmap()
+                    e.Graphics.DrawImage(bmp, r)
+                End Using
             End If
 
             Dim sf As New StringFormat
@@ -425,7 +427,7 @@ Partial Module SPSM
                 If Not MyIsNumeric(obj) Then
                     MyCdcml = 0
                 Else
-                    MyCdcml = Decimal.Parse(CStr(obj), appCI)
+                    MyCdcml = Decimal.Parse(CStr(obj), Globalization.NumberStyles.Float, appCI)
                 End If
             Else
                 If Not MyIsNumeric(obj) Then
@@ -433,7 +435,7 @@ Partial Module SPSM
                 Else
                     ' With no application culture, the thread's current culture decides the
                     ' separators.
-                    MyCdcml = Decimal.Parse(CStr(obj))
+                    MyCdcml = Decimal.Parse(CStr(obj), Globalization.NumberStyles.Float)
                 End If
             End If
         End Function
@@ -519,23 +521,32 @@ Partial Module SPSM
                 objOS = New Management.ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem")
                 objCS = New Management.ManagementObjectSearcher("SELECT * FROM Win32_ComputerSystem")
                 ' If the query returns several instances, the last one's values are kept.
-                For Each objMgmt In objOS.Get()
-                    m_strOSName = objMgmt("name").ToString
-                    m_strOSVersion = objMgmt("version").ToString
-                    m_strComputerName = objMgmt("csname").ToString
-                    m_strWindowsDir = objMgmt("windowsdirectory").ToString
-                Next
-                For Each objMgmt In objCS.Get()
-                    m_strManufacturer = objMgmt("manufacturer").ToString
-                    m_StrModel = objMgmt("model").ToString
-                    m_strSystemType = objMgmt("systemtype").ToString
-                Next
+                Using colOS As Management.ManagementObjectCollection = objOS.Get()
+                    For Each objMgmt In colOS
+                        m_strOSName = objMgmt("name").ToString
+                        m_strOSVersion = objMgmt("version").ToString
+                        m_strComputerName = objMgmt("csname").ToString
+                        m_strWindowsDir = objMgmt("windowsdirectory").ToString
+                    Next
+                End Using
+                Using colCS As Management.ManagementObjectCollection = objCS.Get()
+                    For Each objMgmt In colCS
+                        m_strManufacturer = objMgmt("manufacturer").ToString
+                        m_StrModel = objMgmt("model").ToString
+                        m_strSystemType = objMgmt("systemtype").ToString
+                    Next
+                End Using
                 ' objOS is queried a second time here, which runs the WMI query again.
-                For Each objMgmt In objOS.Get()
-                    m_strTPM = objMgmt("freephysicalmemory").ToString
-                Next
+                Using colMem As Management.ManagementObjectCollection = objOS.Get()
+                    For Each objMgmt In colMem
+                        m_strTPM = objMgmt("totalvisiblememorysize").ToString
+                    Next
+                End Using
 
             Catch ex As Exception
+            Finally
+                If objOS IsNot Nothing Then objOS.Dispose()
+                If objCS IsNot Nothing Then objCS.Dispose()
             End Try
         End Sub
         Public ReadOnly Property ComputerName() As Object
