@@ -65,8 +65,9 @@ Partial Public Class ShowTable
     Private grdColumnIndex As Integer
 
     Private Sub SizeColumnToFitContent(ByVal col As Integer)
+        Dim grfx As Graphics = Nothing
         Try
-            Dim grfx As Graphics = Graphics.FromHwnd(Me.Handle)
+            grfx = Graphics.FromHwnd(Me.Handle)
             ' This is the layout width given to MeasureString, so measured text is limited to
             ' about 250 pixels and a column tops out near 260.
             Dim intMaxWidth As Integer = 250
@@ -112,6 +113,8 @@ Partial Public Class ShowTable
 
         Catch exc As Exception
             MessageBox.Show(exc.TargetSite.Name + ": " + exc.Message + Environment.NewLine + exc.StackTrace, "g_strruntimeerrormsg", MessageBoxButtons.OK)
+        Finally
+            If grfx IsNot Nothing Then grfx.Dispose()
         End Try
 
     End Sub
@@ -311,7 +314,7 @@ Partial Public Class ShowTable
 
         If dt.Rows.Count > 0 Then
             For Each col In dt.Columns
-                If TypeOf CObj(col.DataType) Is System.Guid Or TypeOf CObj(col.DataType) Is Byte() Then
+                If col.DataType Is GetType(System.Guid) OrElse col.DataType Is GetType(Byte()) Then
                 Else
                     strTable = strTable & strDelim & col.Caption
                     strDelim = vbTab
@@ -322,7 +325,7 @@ Partial Public Class ShowTable
             For Each row In dt.Rows
                 strDelim = String.Empty
                 For Each col In dt.Columns
-                    If TypeOf CObj(col.DataType) Is System.Guid Or TypeOf CObj(col.DataType) Is Byte() Then
+                    If col.DataType Is GetType(System.Guid) OrElse col.DataType Is GetType(Byte()) Then
                         strTable = strTable & strDelim & ""
                         strDelim = vbTab
                     Else
