@@ -206,16 +206,16 @@ Public Class SimulationManagement
                 System.Windows.Forms.MessageBox.Show(SPSM.g_objResources.GetString("SIMMGT_GLASS_BOX_MUST_EXIST"))
                 Exit Sub
             End If
-            ' This runs whenever the box holds a path, even if Glass Box is unchecked, because the
-            ' load step fills the box from the saved setting.
-            If Me.txtGlassBoxLocation.Text.Trim <> "" Then
+            ' This runs only when Glass Box is checked, because the load step fills the box from
+            ' the saved setting even when Glass Box is unchecked.
+            If (Me.chkGlassBox.Checked) AndAlso (Me.txtGlassBoxLocation.Text.Trim <> "") Then
                 Dim blnMetaDataFilesPresent As Boolean = True
                 Dim strGlassBoxFileName As String = System.IO.Path.GetFileName(Me.txtGlassBoxLocation.Text.Trim)
                 Dim strGlassBoxEXEDirectory As String = System.IO.Path.GetDirectoryName(Me.txtGlassBoxLocation.Text.Trim)
                 ' With "model.exe" this gives "modelEN.xml" and "modelFR.xml" in the same folder.
-                ' Replace is case-sensitive, so a name ending in ".EXE" is left unchanged.
-                Dim strGBOutFileEN As String = strGlassBoxFileName.Replace(".exe", "EN.xml")
-                Dim strGBOutFileFR As String = strGlassBoxFileName.Replace(".exe", "FR.xml")
+                ' The match ignores case, so a name ending in ".EXE" is handled the same way.
+                Dim strGBOutFileEN As String = Replace(strGlassBoxFileName, ".exe", "EN.xml", 1, -1, CompareMethod.Text)
+                Dim strGBOutFileFR As String = Replace(strGlassBoxFileName, ".exe", "FR.xml", 1, -1, CompareMethod.Text)
                 If Not System.IO.File.Exists(strGlassBoxEXEDirectory & "\" & strGBOutFileEN) Then blnMetaDataFilesPresent = False
                 If Not System.IO.File.Exists(strGlassBoxEXEDirectory & "\" & strGBOutFileFR) Then blnMetaDataFilesPresent = False
                 ' The files are rebuilt only when one is missing. The check is then repeated, and
