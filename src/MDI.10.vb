@@ -363,7 +363,7 @@ Partial Public Class MDI
 
         ' Builds only the arguments, starting with a space so they can follow an executable name.
         ' Example: with a CPRSFILE value of ctl.prs, strPath C:\Sim and strFileName run.ctl, the
-        ' result is  -i ctl.prs "C:\Sim\run.ctl".
+        ' result is  -i "ctl.prs" "C:\Sim\run.ctl".
         Dim strCommand As String
         Dim strParameterFile As String
 
@@ -380,8 +380,12 @@ Partial Public Class MDI
                 Case SPSM.g_enuParameterCategory.VariantTaxTransferParameter
                     strParameterFile = m_objSimulation.VariantTaxTransferParameters("MPRSFILE").Value
             End Select
-            ' Only the path and file name are wrapped in quotes; the parameter file value goes in
-            ' as it stands. strPath should not end with a backslash, since one is added here.
+            ' The parameter file value and the path and file name are each wrapped in quotes, so
+            ' each reaches compparm as one argument. strPath should not end with a backslash,
+            ' since one is added here.
+            If Not String.IsNullOrEmpty(strParameterFile) Then
+                strParameterFile = """" & strParameterFile.Replace("""", "") & """"
+            End If
             strCommand = " -i " & strParameterFile & " " & """" & strPath & "\" & strFileName & """"
             Return strCommand
         Catch ex As System.Exception
