@@ -303,7 +303,7 @@ Partial Class MDI
         Try
             ' set the title bar
             If strSimulationName <> "" Then
-                If SPSM.g_strSPSMVersion >= "16.0" Then
+                If Val(SPSM.g_strSPSMVersion) >= 16.0 Then
                     ' Unlike Help, this check trims and ignores case, and any value other than
                     ' "EN" shows the French description.
                     If SPSM.g_strInterfaceLanguage.Trim.ToUpper = "EN" Then

@@ -313,7 +313,7 @@ Partial Public Class MDI
                     .ControlParameters("OUTVARMPR").Value = .Name & "_V.mpr"
                     .ControlParameters("INPBASMPR").Value = .Name & "_B.mpr"
                     'Cross version safe for OUTBASMPR
-                    If g_strSPSMVersion >= "15.1" Then
+                    If Val(g_strSPSMVersion) >= 15.1 Then
                         .ControlParameters("OUTBASMPR").Value = .Name & "_B.mpr"
                     End If
                     .ControlParameters("OUTCPR").Value = .Name & ".cpr"

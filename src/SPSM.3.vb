@@ -97,7 +97,7 @@ Partial Module SPSM
 
                                 ' These description names are mapped to their E-suffixed names
                                 ' before lookup, so the reference collection finds them.
-                                If g_strSPSMVersion >= "16.0" Then
+                                If Val(g_strSPSMVersion) >= 16.0 Then
                                     If strParmName.Trim().ToUpper() = "CPRDESC" Then
                                         strParmName = "CPRDESCE"
                                     End If
