@@ -359,7 +359,7 @@ Partial Public Class MDI
 
         ' Keep this list in step with the file-name parameters set in SaveSimulationAs. Editors
         ' are matched on exact ParmName.
-        strITP = DirectCast(New String() {"INPAPR", _
+        strITP = New String() {"INPAPR", _
                                        "INPVARMPR", _
                                        "INPBASMPR", _
                                        "OUTBASMPR", _
@@ -369,7 +369,7 @@ Partial Public Class MDI
                                        "OUTLOG", _
                                        "OUTVARMRS", _
                                        "OUTASC", _
-                                       "OUTTBL"}, String())
+                                       "OUTTBL"}
         Try
 
             For Each strITPtoSync In strITP

@@ -542,7 +542,7 @@ Partial Public Class ParameterEditor
                         strValues += strTableValue
                         strTableValue = ""
                     Else
-                        strValues = CType(strValues, String).TrimEnd(";"c)
+                        strValues = strValues.TrimEnd(";"c)
                     End If
             End Select
             GetParameterValue = strValues

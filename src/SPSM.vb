@@ -567,7 +567,7 @@ Partial Friend Module SPSM
             ev.Graphics.DrawString(line, m_printFont, _
                System.Drawing.Brushes.Black, leftMargin, _
                yPos, New StringFormat())
-            count = count + CInt(1)
+            count = count + 1
 
             ' Stopping once the text is used up, or at allLines.Length, keeps allLines(count) inside
             ' the array. For example, "a" CR "b" CR splits into three items, "a", "b" and "", and
