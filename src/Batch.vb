@@ -270,7 +270,7 @@ Public Class Batch
                 If Me.SaveFileDialog1.ShowDialog = DialogResult.OK Then
                     Dim strSavePath As String = Me.SaveFileDialog1.FileName
                     Dim strBatchFile As String
-                    Dim sss As StreamWriter
+                    Dim swBatchFile As StreamWriter
                     Dim strSimulationPath As String
                     Dim strSimulationNamePath As String
                     Dim strSimulationNameNoExt As String = strSavePath.Substring(strSavePath.LastIndexOfAny("\/".ToCharArray) + 1)
@@ -278,17 +278,17 @@ Public Class Batch
                     strSimulationNameNoExt = strSimulationNameNoExt.Split(New Char() {CType(".", Char)})(0)
 
                     ' CreateText overwrites an existing file of the same name.
-                    sss = File.CreateText(strSavePath)
+                    swBatchFile = File.CreateText(strSavePath)
                     ' Putting the Win32 folder first on PATH lets the script find the model tools
                     ' by folder.
-                    sss.WriteLine("SET PATH=" & g_strSPSMWin32Path & ";%PATH%")
-                    sss.WriteLine("SET SPSM=" & g_strSPSMPath)
-                    sss.WriteLine("SET SPSD=" & g_strSPSDPath)
+                    swBatchFile.WriteLine("SET PATH=" & g_strSPSMWin32Path & ";%PATH%")
+                    swBatchFile.WriteLine("SET SPSM=" & g_strSPSMPath)
+                    swBatchFile.WriteLine("SET SPSD=" & g_strSPSDPath)
                     ' Compared as-is, so only lowercase "en" writes E; any other value writes F.
                     If g_strInterfaceLanguage = "en" Then
-                        sss.WriteLine("SET SPSMLANG=E")
+                        swBatchFile.WriteLine("SET SPSMLANG=E")
                     Else
-                        sss.WriteLine("SET SPSMLANG=F")
+                        swBatchFile.WriteLine("SET SPSMLANG=F")
                     End If
                     Dim row As DataRow
                     For Each row In m_dtBatches.Rows
@@ -300,7 +300,7 @@ Public Class Batch
                         'get path without filename
                         strSimulationPath = strSimulationPath.Substring(0, strSimulationPath.LastIndexOfAny("\/".ToCharArray))
                         ' Each job runs with its simulation's folder as the current directory.
-                        sss.WriteLine("cd " & strSimulationPath)
+                        swBatchFile.WriteLine("cd " & strSimulationPath)
 
                         ' Executable and simulation paths are quoted so paths with spaces stay
                         ' single arguments.
@@ -310,12 +310,12 @@ Public Class Batch
                             ' C:\sims\base.tbl and base, right after that job's run line.
                             strBatchFile &= Environment.NewLine & """" & g_strSPSMWin32Path & "\" & strExportExe & """" & " " & strSimulationNamePath & ".tbl " & strSimulationNamePath.Substring(strSimulationNamePath.LastIndexOfAny("\/".ToCharArray) + 1)
                         End If
-                        sss.WriteLine(strBatchFile)
+                        swBatchFile.WriteLine(strBatchFile)
                     Next
                     ' The file is flushed and closed before its path is recorded, so Execute never
                     ' launches a partly written script.
-                    sss.Flush()
-                    sss.Close()
+                    swBatchFile.Flush()
+                    swBatchFile.Close()
                     m_strLastBatchSaved = strSavePath
                     Return True
                 End If
