@@ -181,10 +181,6 @@ Partial Public Class ParameterEditor
                 'Create a new DataTable
                 dt = New DataTable
 
-                'This is a track-back, if a delimiter such as
-                '" will be inserted in a field by Access2000 if
-                'there are special characters within a TEXT field
-                Dim sDelimitBack As String
 
                 'Open the stream
                 sr = New StreamReader(CType(iData.GetData(DataFormats.CommaSeparatedValue), Stream))
@@ -194,7 +190,6 @@ Partial Public Class ParameterEditor
 
                     Dim value As String
                     Dim row() As String
-                    Dim ColCount As Integer
                     value = sr.ReadLine
                     value = value.Trim
 
