@@ -181,12 +181,12 @@ Public Class Export
                 ' when it exits with code 0.
                 p.Start()
                 p.WaitForExit()
-                If p.ExitCode <> 0 Then
-                    MessageBox.Show(strFilePrefix.Trim() + " exited with code " + p.ExitCode.ToString(), SPSM.g_strMDI_MESSAGEBOX_TITLE)
-                    p.Dispose()
+                Dim intExitCode As Integer = p.ExitCode
+                p.Dispose()
+                If intExitCode <> 0 Then
+                    MessageBox.Show(strFilePrefix.Trim() + " exited with code " + intExitCode.ToString(), SPSM.g_strMDI_MESSAGEBOX_TITLE)
                     Exit Sub
                 End If
-                p.Dispose()
                 MessageBox.Show(SPSM.g_strEXP_EXPORT_COMPLETE, SPSM.g_strMDI_MESSAGEBOX_TITLE)
                 Me.Close()
             Else

@@ -565,8 +565,6 @@ Public Class Converter
             myFile.WriteLine("EXIT")
             myFile.Close()
             strResult = pProcess.StandardOutput.ReadToEnd()
-            '   Cleanup
-            pProcess.Dispose()
             SaveSimulation = True
             ' Cleared here as well, so any caller of SaveSimulation resets the unsaved state on
             ' success.

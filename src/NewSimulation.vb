@@ -39,6 +39,7 @@ Public Class NewSimulation
     Dim blnDefaultStem As Boolean = False
     Dim strFile As String
     Dim strBaseYear As String
+    Dim intBaseYearItem As Integer
     Try
       m_strPath = strPath
       cboFileName.Items.Clear()
@@ -85,7 +86,8 @@ Public Class NewSimulation
       strBaseYear = g_BaseYear
       ' FindString returns -1 when no item starts with the base year; the selection made on the
       ' line above is then kept.
-      If cboFileName.FindString(strBaseYear) >= 0 Then cboFileName.SelectedIndex = cboFileName.FindString(strBaseYear)
+      intBaseYearItem = cboFileName.FindString(strBaseYear)
+      If intBaseYearItem >= 0 Then cboFileName.SelectedIndex = intBaseYearItem
     Catch ex As Exception
       ' Errors are shown and swallowed, so the caller continues with whatever was listed so far.
       MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & Environment.NewLine & ex.StackTrace, g_strRuntimeErrormsg, MessageBoxButtons.OK)
