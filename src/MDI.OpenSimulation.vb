@@ -178,14 +178,14 @@ Partial Public Class MDI
 
         Dim objParameter As Parameter
 
-        ' Only node texts that are not yet keys in the category's collection get a new parameter.
-        ' Nodes already present are left untouched.
-        objParameter = objParameterCollection.Item(ParameterTreeNode.Text)
+        ' The name is the text before the first space, asterisk or hyphen, so "ABC - Some
+        ' text" gives "ABC". A node text that starts with a space yields an empty name, which
+        ' matches no metadata entry.
+        Dim strParameterName As String = ParameterTreeNode.Text.Split(" * -".ToCharArray).GetValue(0).ToString
+        ' Only names that are not yet keys in the category's collection get a new parameter.
+        ' Parameters already present are left untouched.
+        objParameter = objParameterCollection.Item(strParameterName)
         If IsNothing(objParameter) Then
-            ' The name is the text before the first space, asterisk or hyphen, so "ABC - Some
-            ' text" gives "ABC". A node text that starts with a space yields an empty name, which
-            ' matches no metadata entry.
-            Dim strParameterName As String = ParameterTreeNode.Text.Split(" * -".ToCharArray).GetValue(0).ToString
             Dim oExistingDoc As XmlDocument = m_objSimulation.ParameterMetaData
             ' Every child of the metadata section must be an element. A comment node would fail
             ' the implicit conversion to XmlElement while walking siblings.
@@ -241,8 +241,7 @@ Partial Public Class MDI
 
                 Select Case ParameterCategory
                     Case g_enuParameterCategory.ControlParameter
-                        ' The key is the trimmed name, not the full node text that the existence
-                        ' check above used.
+                        ' The key is the trimmed name that the existence check above used.
                         m_objSimulation.ControlParameters.Add(strParameterName, objParameter)
 
                     Case g_enuParameterCategory.AdjustmentParameter

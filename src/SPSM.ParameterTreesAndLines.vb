@@ -266,10 +266,10 @@ Partial Module SPSM
                                 If strValue <> "" Then strValue = strValue & newline
                                 currentLine = GetNextLine()
                                 ' Continuation lines are kept untrimmed, '#' text included.
-                                ' Collection stops at the first line that looks like a parameter
-                                ' or a '##' header, or at end of input. That line stays in
-                                ' currentLine for the caller to parse next.
-                                While IsNothing(currentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False
+                                ' Collection stops at the first line that looks like a parameter,
+                                ' a '##' header or a source or update note, or at end of input.
+                                ' That line stays in currentLine for the caller to parse next.
+                                While IsNothing(currentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False AndAlso Not currentLine.Trim.StartsWith("# Source") AndAlso Not currentLine.Trim.StartsWith("# Update: ")
                                     strValue = strValue & currentLine & Environment.NewLine
                                     'NOTE DIFFERENCE  - environment newline can be only 1, which is
                                     'confusing when indexing a string
@@ -358,7 +358,7 @@ Partial Module SPSM
                                 strValue = currentLine.TrimStart.Split("#"c)(0).Trim
                                 If strValue <> "" Then strValue = strValue & newline
                                 currentLine = GetNextLine()
-                                While IsNothing(currentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False
+                                While IsNothing(currentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False AndAlso Not currentLine.Trim.StartsWith("# Source") AndAlso Not currentLine.Trim.StartsWith("# Update: ")
                                     strValue = strValue & currentLine & Environment.NewLine
                                     'NOTE DIFFERENCE  - environment newline can be only 1, which is
                                     'confusing when indexing a string
@@ -450,9 +450,18 @@ Partial Module SPSM
                     Case g_enuParameterCategory.AdjustmentParameter
                         xmlElem = CType(objParentSimulation.ParameterMetaData.DocumentElement.GetElementsByTagName("adjustment_hierarchy").Item(0), XmlElement)
                     Case g_enuParameterCategory.BaseTaxTransferParameter
-                        xmlElem = CType(objParentSimulation.ParameterMetaData.DocumentElement.GetElementsByTagName("standard_model_hierarchy").Item(0), XmlElement)
+                        ' As in CreateParameterTrees, method 3 follows the alternate hierarchy.
+                        If g_intBASMETH = 3 Then
+                            xmlElem = CType(objParentSimulation.ParameterMetaData.DocumentElement.GetElementsByTagName("alternate_model_hierarchy").Item(0), XmlElement)
+                        Else
+                            xmlElem = CType(objParentSimulation.ParameterMetaData.DocumentElement.GetElementsByTagName("standard_model_hierarchy").Item(0), XmlElement)
+                        End If
                     Case g_enuParameterCategory.VariantTaxTransferParameter
-                        xmlElem = CType(objParentSimulation.ParameterMetaData.DocumentElement.GetElementsByTagName("alternate_model_hierarchy").Item(0), XmlElement)
+                        If g_intVARMETH = 3 Then
+                            xmlElem = CType(objParentSimulation.ParameterMetaData.DocumentElement.GetElementsByTagName("alternate_model_hierarchy").Item(0), XmlElement)
+                        Else
+                            xmlElem = CType(objParentSimulation.ParameterMetaData.DocumentElement.GetElementsByTagName("standard_model_hierarchy").Item(0), XmlElement)
+                        End If
                 End Select
                 ' An unlisted category leaves xmlElem Nothing, so this throws. The Catch shows the
                 ' error and the function returns False, the Boolean default.

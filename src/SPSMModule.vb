@@ -300,9 +300,10 @@ Partial Module SPSM
 
                 Return strRet
             Catch ex As Exception
-                ' After the message box the function reaches End Function without a Return, so the
-                ' caller receives Nothing rather than a string.
+                ' After the message box the value is returned unchanged, so the caller never
+                ' stores Nothing.
                 MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & Environment.NewLine & ex.StackTrace, g_strRuntimeErrormsg, MessageBoxButtons.OK)
+                Return parm.Value
             End Try
 
         End Function

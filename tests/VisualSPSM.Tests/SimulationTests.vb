@@ -64,8 +64,13 @@ Public Class SimulationTests
     Public Sub SaveAsWritesTheFilesAndOpenBringsTheSimulationBack()
         Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
         EditValue(frmMain, frmMain.treVTTParams, frmMain.m_objSimulation.VariantTaxTransferParameters, "CHILDBEN", "1800.00")
+        ' The variant (method 2) is written in the standard hierarchy that its tree shows, however the alternate one differs.
+        Dim xmlAlternate As Xml.XmlNode = frmMain.m_objSimulation.ParameterMetaData.GetElementsByTagName("alternate_model_hierarchy")(0)
+        Dim xmlChildBenefit As Xml.XmlNode = xmlAlternate.SelectSingleNode(".//item[@name='CHILDBEN']")
+        xmlChildBenefit.ParentNode.RemoveChild(xmlChildBenefit)
         Dim strFolder As String = SaveAs(frmMain, "mysim")
         Assert.Empty(m_colMessages)
+        Assert.Matches("(?m)^CHILDBEN\s+1800\.00", File.ReadAllText(Path.Combine(strFolder, "mysim_V.mpr")))
         For Each strFile As String In {"mysim.cpr", "mysim.apr", "mysim_B.mpr", "mysim_V.mpr", "mysim.cpd", "mysim.apd", "mysim_B.mpd", "mysim_V.mpd", "mysim.sta"}
             Assert.True(File.Exists(Path.Combine(strFolder, strFile)), strFile)
         Next
@@ -76,10 +81,15 @@ Public Class SimulationTests
         ' Close, then Open: the values and the editor window named in the .sta come back.
         TestEnvironment.AnswerModals(Sub() frmMain.mnuFileCloseSimulation.PerformClick(), m_colMessages)
         Assert.Empty(frmMain.MdiChildren)
-        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileOpenSimulation.PerformClick(), m_colMessages, Path.Combine(strFolder, "mysim.cpr"))
+        ' A source note under a text of several lines is read as its source, not as more text.
+        Dim strCpr As String = Path.Combine(strFolder, "mysim.cpr")
+        File.WriteAllText(strCpr, Text.RegularExpressions.Regex.Replace(File.ReadAllText(strCpr), "(?m)^(UVAR .*\n)", "$1X = 1" & vbLf & vbLf & Space(34) & "# Source: Budget 2005" & vbLf))
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileOpenSimulation.PerformClick(), m_colMessages, strCpr)
         Assert.Empty(m_colMessages)
         Assert.Equal("mysim", frmMain.m_objSimulation.Name)
         Assert.Equal("1800.00", frmMain.m_objSimulation.VariantTaxTransferParameters("CHILDBEN").Value.Trim)
+        Assert.Equal("X = 1", frmMain.m_objSimulation.ControlParameters("UVAR").Value.TrimEnd)
+        Assert.Equal("Budget 2005", frmMain.m_objSimulation.ControlParameters("UVAR").SourceENG)
         Assert.Contains(frmMain.MdiChildren, Function(f) TypeOf f Is ParameterEditor AndAlso f.Text.Contains("CHILDBEN"))
 
         ' The recent-simulations menu reopens it too.
@@ -93,6 +103,18 @@ Public Class SimulationTests
         Assert.Empty(m_colMessages)
         Assert.Equal("mysim", frmMain.m_objSimulation.Name)
         Assert.Equal("1800.00", frmMain.m_objSimulation.VariantTaxTransferParameters("CHILDBEN").Value.Trim)
+    End Sub
+
+    ' With descriptions in the tree, a user-defined parameter that the files hold gets no second entry.
+    <Fact>
+    Public Sub DescriptionsInTheTreeAddNoSecondUserDefinedParameter()
+        g_blnIncludeDescriptionsInTree = True
+        Try
+            Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
+            Assert.Equal(1, CType(frmMain.m_objSimulation.AdjustmentParameters, IEnumerable).Cast(Of String).Count(Function(strName) strName = "ADJYEAR"))
+        Finally
+            g_blnIncludeDescriptionsInTree = False
+        End Try
     End Sub
 
     ' The menus validate the open editors against the values the trees hold: after Save those are the saved ones.
@@ -220,6 +242,17 @@ Public Class SimulationTests
         Assert.Equal("1200.00", frmMain.m_objSimulation.BaseTaxTransferParameters("CHILDBEN").Value.Trim)
         Assert.Contains("*", frmMain.FindTreeNode(frmMain.treVTTParams.Nodes(0), "CHILDBEN").Text)
         Assert.DoesNotContain("*", frmMain.FindTreeNode(frmMain.treVTTParams.Nodes(0), "PHASEINC").Text)
+
+        ' A lookup without rows: the file is still read, and the empty value is kept, to be corrected.
+        File.WriteAllLines(strFile, File.ReadAllLines(Path.Combine(TestEnvironment.SPSDFolder, "ba05.mpr")).Where(Function(s) Not s.EndsWith("0.050") AndAlso Not s.EndsWith("0.080") AndAlso Not s.EndsWith("0.000")).Select(Function(s) s.Replace("SURTAX       3", "SURTAX       0")))
+        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileReadParameterFile.PerformClick(), m_colMessages, strFile,
+                                     Sub(frm)
+                                         Dim frmSelect As Global.VisualZALBEZO.SelectBaseVariant = CType(frm, Global.VisualZALBEZO.SelectBaseVariant)
+                                         frmSelect.optVariant.Checked = True
+                                         frmSelect.btnOK.PerformClick()
+                                     End Sub)
+        Assert.DoesNotContain(g_strMDI_INCOMPATIBLE_TT_PARAM_FILE, m_colMessages)
+        Assert.Equal("", frmMain.m_objSimulation.VariantTaxTransferParameters("SURTAX").Value)
     End Sub
 
 End Class
