@@ -182,7 +182,9 @@ Public Class Batch
             ' Mono's current column keeps what it read for the current row's index (Export's tick, the
             ' Job's edit box), then paints or commits it there: its edit is ended before rows change.
             grdBatches.EndEdit(DataGridTableStyle1.GridColumnStyles(grdBatches.CurrentCell.ColumnNumber), grdBatches.CurrentRowIndex, False)
-            m_dtBatches.Rows(grdBatches.CurrentRowIndex).Delete()
+            ' The grid shows the table's DefaultView, which a click on a column header sorts, so its
+            ' row index is a position in that view.
+            m_dtBatches.DefaultView(grdBatches.CurrentRowIndex).Row.Delete()
             ' Removes the Deleted row from Rows so counts and indices stay in step with the grid.
             m_dtBatches.AcceptChanges()
         End If
@@ -195,20 +197,24 @@ Public Class Batch
                     ' As in btnRemove_Click, for Mono's current column.
                     grdBatches.EndEdit(DataGridTableStyle1.GridColumnStyles(grdBatches.CurrentCell.ColumnNumber), grdBatches.CurrentRowIndex, False)
                     ' Swaps field values with the row above instead of moving the DataRow.
-                    Dim strJob As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Job"), String)
-                    Dim blnExportFlag As Boolean = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("ExportFlag"), Boolean)
-                    Dim strExecutable As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Executable"), String)
-                    Dim strSimulation As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Simulation"), String)
+                    ' The rows are taken from the grid's view before any value changes, because a change
+                    ' re-sorts a sorted view.
+                    Dim rowOther As DataRow = m_dtBatches.DefaultView(grdBatches.CurrentRowIndex - 1).Row
+                    Dim rowCurrent As DataRow = m_dtBatches.DefaultView(grdBatches.CurrentRowIndex).Row
+                    Dim strJob As String = CType(rowOther("Job"), String)
+                    Dim blnExportFlag As Boolean = CType(rowOther("ExportFlag"), Boolean)
+                    Dim strExecutable As String = CType(rowOther("Executable"), String)
+                    Dim strSimulation As String = CType(rowOther("Simulation"), String)
 
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Job") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Job"), String)
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("ExportFlag") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("ExportFlag"), Boolean)
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Executable") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Executable"), String)
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex - 1)("Simulation") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Simulation"), String)
+                    rowOther("Job") = CType(rowCurrent("Job"), String)
+                    rowOther("ExportFlag") = CType(rowCurrent("ExportFlag"), Boolean)
+                    rowOther("Executable") = CType(rowCurrent("Executable"), String)
+                    rowOther("Simulation") = CType(rowCurrent("Simulation"), String)
 
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Job") = strJob
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("ExportFlag") = blnExportFlag
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Executable") = strExecutable
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Simulation") = strSimulation
+                    rowCurrent("Job") = strJob
+                    rowCurrent("ExportFlag") = blnExportFlag
+                    rowCurrent("Executable") = strExecutable
+                    rowCurrent("Simulation") = strSimulation
 
                     m_dtBatches.AcceptChanges()
                     ' Mono's grid repaints a changed row only while its list edits that row: the swapped rows are
@@ -228,20 +234,23 @@ Public Class Batch
                 If grdBatches.CurrentRowIndex < m_dtBatches.Rows.Count - 1 Then
                     ' As in btnRemove_Click, for Mono's current column.
                     grdBatches.EndEdit(DataGridTableStyle1.GridColumnStyles(grdBatches.CurrentCell.ColumnNumber), grdBatches.CurrentRowIndex, False)
-                    Dim strJob As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Job"), String)
-                    Dim blnExportFlag As Boolean = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("ExportFlag"), Boolean)
-                    Dim strExecutable As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Executable"), String)
-                    Dim strSimulation As String = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Simulation"), String)
+                    ' As in btnMoveUp_Click, the rows are taken from the grid's view.
+                    Dim rowOther As DataRow = m_dtBatches.DefaultView(grdBatches.CurrentRowIndex + 1).Row
+                    Dim rowCurrent As DataRow = m_dtBatches.DefaultView(grdBatches.CurrentRowIndex).Row
+                    Dim strJob As String = CType(rowOther("Job"), String)
+                    Dim blnExportFlag As Boolean = CType(rowOther("ExportFlag"), Boolean)
+                    Dim strExecutable As String = CType(rowOther("Executable"), String)
+                    Dim strSimulation As String = CType(rowOther("Simulation"), String)
 
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Job") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Job"), String)
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("ExportFlag") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("ExportFlag"), Boolean)
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Executable") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Executable"), String)
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex + 1)("Simulation") = CType(m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Simulation"), String)
+                    rowOther("Job") = CType(rowCurrent("Job"), String)
+                    rowOther("ExportFlag") = CType(rowCurrent("ExportFlag"), Boolean)
+                    rowOther("Executable") = CType(rowCurrent("Executable"), String)
+                    rowOther("Simulation") = CType(rowCurrent("Simulation"), String)
 
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Job") = strJob
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("ExportFlag") = blnExportFlag
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Executable") = strExecutable
-                    m_dtBatches.Rows(grdBatches.CurrentRowIndex)("Simulation") = strSimulation
+                    rowCurrent("Job") = strJob
+                    rowCurrent("ExportFlag") = blnExportFlag
+                    rowCurrent("Executable") = strExecutable
+                    rowCurrent("Simulation") = strSimulation
 
                     m_dtBatches.AcceptChanges()
                     ' As in btnMoveUp_Click.

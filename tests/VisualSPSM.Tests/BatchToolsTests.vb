@@ -23,11 +23,11 @@ Public Class BatchToolsTests
         Next
     End Sub
 
-    ' A mouse click on a grid cell, as the grid receives it: the focus, then the button down and up.
-    Private Shared Sub ClickCell(ByVal grd As DataGrid, ByVal intRow As Integer, ByVal intColumn As Integer)
+    ' A mouse click on a grid cell (or on its column's header), as the grid receives it: the focus, then the button down and up.
+    Private Shared Sub ClickCell(ByVal grd As DataGrid, ByVal intRow As Integer, ByVal intColumn As Integer, Optional ByVal blnHeader As Boolean = False)
         grd.Focus()
         Dim rctCell As Drawing.Rectangle = grd.GetCellBounds(intRow, intColumn)
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, rctCell.X + rctCell.Width \ 2, rctCell.Y + rctCell.Height \ 2, 0)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, rctCell.X + rctCell.Width \ 2, If(blnHeader, rctCell.Y - 3, rctCell.Y + rctCell.Height \ 2), 0)
         For Each strMethod As String In {"OnMouseDown", "OnMouseUp"}
             GetType(DataGrid).GetMethod(strMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grd, {e})
         Next
@@ -96,6 +96,26 @@ Public Class BatchToolsTests
         Dim strLines() As String = File.ReadAllLines(Path.Combine(strDir1, "runs.bat"))
         Assert.DoesNotContain(strLines, Function(l) l.Contains("sim2"))
         Assert.Equal({Path.Combine(strDir1, "sim1") & ".tbl sim1"}, strLines.Where(Function(l) l.Contains("import.exe")).Select(Function(l) l.Substring(l.LastIndexOf(""" ") + 2)))
+        frmBatch.Close()
+    End Sub
+
+    ' The list sorted by a click on the Job header: Remove takes away the job of the row chosen, not the one at its place in the table.
+    <Fact>
+    Public Sub RemoveInTheSortedListTakesAwayTheChosenJob()
+        Dim strDir1 As String = TestEnvironment.NewTemporaryFolder()
+        Dim strDir2 As String = TestEnvironment.NewTemporaryFolder()
+        Dim frmBatch As Batch = BatchAfterSavingTwoSimulations(strDir1, strDir2)
+        For Each strSimulation As String In {Path.Combine(strDir2, "sim2.cpr"), Path.Combine(strDir1, "sim1.cpr")}
+            frmBatch.txtSimulation.Text = strSimulation
+            frmBatch.btnAdd.PerformClick()
+        Next
+        ClickCell(frmBatch.grdBatches, 0, 1, True)
+        Assert.StartsWith("sim1.cpr - ", CStr(frmBatch.grdBatches(0, 1)))
+        ClickCell(frmBatch.grdBatches, 0, 1)
+        frmBatch.btnRemove.Focus()
+        frmBatch.btnRemove.PerformClick()
+        Dim dtBatches As DataTable = CType(frmBatch.grdBatches.DataSource, DataView).Table
+        Assert.StartsWith("sim2.cpr - ", CStr(dtBatches.Rows.Cast(Of DataRow).Single()("Job")))
         frmBatch.Close()
     End Sub
 
