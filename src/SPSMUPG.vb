@@ -584,14 +584,14 @@ Public Class SPSMUPG
         While (count < linesPerPage)
 
             curLine = linesOfText(count)
-            Me.m_textToPrint = Me.m_textToPrint.Remove(0, curLine.Length + 1)
+            Me.m_textToPrint = Me.m_textToPrint.Remove(0, Math.Min(curLine.Length + 1, Me.m_textToPrint.Length))
 
             yPosition = topMargin + (count * Me.m_printFont.GetHeight(ev.Graphics))
             ev.Graphics.DrawString(curLine, Me.m_printFont, Brushes.Black, leftMargin, yPosition, New StringFormat)
             count += 1
-            ' The loop stops before the last split piece, so text after the final CR stays in
-            ' m_textToPrint for the next page.
-            If count >= (linesOfText.Length - 1) Then
+            ' The loop stops once the text is used up, so a last line without a CR is printed
+            ' too, and a CR at the very end adds no empty line.
+            If count >= linesOfText.Length OrElse Me.m_textToPrint.Length = 0 Then
                 Exit While
             End If
         End While
@@ -1078,8 +1078,7 @@ Public Class SPSMUPG
             Dim blnVisibility As Boolean
             Dim objVSPSMConfig As VisualSPSMConfigurationReader
             ' Switches the shared GetNextLine to the in-memory buffer for the rest of this load.
-            ' The flag is not cleared when the method ends, so later GetNextLine calls keep
-            ' reading strcolBufferParmFile until something sets it back to False.
+            ' The flag is cleared once the buffer is released.
             m_blnBufferFlag = True
             Try
                 LoadParameterValuesFromFileV2 = False
@@ -1271,14 +1270,12 @@ Public Class SPSMUPG
                         End If
 
                         ' Validation formatting
-                        If SPSM.g_blnEnableFormatCheckOnLoadingSim And (strFilePath = g_strSPSDPath) Or (strFilePath <> g_strSPSDPath AndAlso IsNothing(CurrentLine) = False AndAlso CurrentLine.Trim() = "" AndAlso IsNothing(objNewParameter) = False AndAlso strLastParmWithError <> objNewParameter.Name) Then
-                            ' The enclosing condition groups as (format check on And path =
-                            ' g_strSPSDPath) Or (everything after), because And binds tighter than
-                            ' Or. Files from g_strSPSDPath are handled on every pass of the loop
-                            ' when the setting is on. Other files are handled only when the
-                            ' current line is blank, a parameter has been read, and that parameter
-                            ' was not the last one handled. Most blocks written by WriteChildNodes
-                            ' end with an empty line, which is what lets this run for them.
+                        If ((SPSM.g_blnEnableFormatCheckOnLoadingSim And (strFilePath = g_strSPSDPath)) Or (strFilePath <> g_strSPSDPath AndAlso IsNothing(CurrentLine) = False AndAlso CurrentLine.Trim() = "")) AndAlso IsNothing(objNewParameter) = False AndAlso strLastParmWithError <> objNewParameter.Name Then
+                            ' Files from g_strSPSDPath are handled on any line when the setting is
+                            ' on, other files only when the current line is blank. Either way a
+                            ' parameter must have been read, and it must not be the last one
+                            ' handled. Most blocks written by WriteChildNodes end with an empty
+                            ' line, which is what lets this run for them.
                             ' ValidateParameter builds its own validator internally, so the
                             ' messages read from objParmValidator below come from a separate
                             ' instance.
@@ -1377,6 +1374,8 @@ Public Class SPSMUPG
                     ' clear the file and release handle
                     strcolBufferParmFile.Clear()
                     strcolBufferParmFile = Nothing
+                    ' GetNextLine reads the stream again, as GetScalarParameterValueFromFile needs.
+                    m_blnBufferFlag = False
 
                     If compatibility_check = True Then
                         If enuCheckCompatibility <> g_enuParameterCategory.Unknown Then
@@ -1389,8 +1388,8 @@ Public Class SPSMUPG
                                     objNewParameter = colUpLoadedParameters("CPRVER")
                                     If IsNothing(objNewParameter) OrElse (CultureSettings.MyIsNumeric(objNewParameter.Value) AndAlso CultureSettings.MyCdbl(objNewParameter.Value) <> CultureSettings.MyCdbl(strVersion)) Then
                                         ' Records the file's CPRVER when it differs numerically
-                                        ' from strVersion.
-                                        g_strPrevSPSMVersion = colUpLoadedParameters("CPRVER").Value
+                                        ' from strVersion. A file without CPRVER records nothing.
+                                        If IsNothing(objNewParameter) = False Then g_strPrevSPSMVersion = objNewParameter.Value
                                         ' Clear empties the very object the caller passed in. Any
                                         ' other reference to it, such as the Simulation property
                                         ' it came from, is left empty. Only the ByRef variable is
@@ -1727,10 +1726,11 @@ Public Class SPSMUPG
 
                         Select Case nametoken
                             ' These names hold free text spread over several lines. The text on
-                            ' the name line and every following line up to the next parameter line
-                            ' or "##" header are joined with line breaks. Example: "UVAR" followed
-                            ' by lines "a" and "b" gives "a" CRLF "b" CRLF. An empty name line
-                            ' adds nothing, so the value then starts at the next line.
+                            ' the name line and every following line up to the next parameter
+                            ' line, "##" header, or source or update note are joined with line
+                            ' breaks. Example: "UVAR" followed by lines "a" and "b" gives "a" CRLF
+                            ' "b" CRLF. An empty name line adds nothing, so the value then starts
+                            ' at the next line.
                             Case "ALGDESC", "XTSPEC", "UVAR", "ASCVARS", "OUTMRSVARS", "INPMRSVARS", "SASVARS", "SELSPEC"
                                 strRepeat = CurrentLine.TrimStart().Split(g_PoundDelim)(fldRawValue).Trim()
                                 If strRepeat <> "" Then
@@ -1738,7 +1738,7 @@ Public Class SPSMUPG
                                 End If
 
                                 CurrentLine = GetNextLine()
-                                While IsNothing(CurrentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False
+                                While IsNothing(CurrentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False AndAlso Not CurrentLine.Trim().StartsWith("# Source") AndAlso Not CurrentLine.Trim().StartsWith("# Update: ")
                                     strRepeat = strRepeat & CurrentLine + System.Environment.NewLine
                                     GetNextLine()
                                 End While
@@ -1880,7 +1880,7 @@ Public Class SPSMUPG
                                 End If
 
                                 CurrentLine = GetNextLine()
-                                While IsNothing(CurrentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False
+                                While IsNothing(CurrentLine) = False AndAlso IsParameter() = False AndAlso IsHeader() = False AndAlso Not CurrentLine.Trim().StartsWith("# Source") AndAlso Not CurrentLine.Trim().StartsWith("# Update: ")
                                     strRepeat = strRepeat & CurrentLine + System.Environment.NewLine
                                     GetNextLine()
                                 End While
@@ -3038,13 +3038,13 @@ Public Class SPSMUPG
 
             Select Case WidPrecNum
                 Case 0
-                    Return FormatDoubleValue(Parm.Value, Parm.Width0, Parm.Prec0)
+                    Return FormatDoubleValue(Parm.Prec0, Parm.Width0, Parm.Value)
                 Case 1
-                    Return FormatDoubleValue(Parm.Value, Parm.Width1, Parm.Prec1)
+                    Return FormatDoubleValue(Parm.Prec1, Parm.Width1, Parm.Value)
                 Case 2
-                    Return FormatDoubleValue(Parm.Value, Parm.Width2, Parm.Prec2)
+                    Return FormatDoubleValue(Parm.Prec2, Parm.Width2, Parm.Value)
                 Case Else
-                    Return FormatDoubleValue(Parm.Value, Parm.Width0, Parm.Prec0)
+                    Return FormatDoubleValue(Parm.Prec0, Parm.Width0, Parm.Value)
             End Select
 
         End Function
@@ -3193,8 +3193,7 @@ Public Class SPSMUPG
         ''' <summary>
         ''' Cell 0 is left as written, cell 1 is copied, and cell 2 is formatted with Prec2 and
         ''' Width2. Cells past the third are dropped. A row with fewer than three cells throws, and
-        ''' the catch shows a message box and returns Nothing, which the loader then stores as the
-        ''' value.
+        ''' the catch shows a message box and returns the value unchanged.
         ''' </summary>
         Public Shared Function FormatLookupSlope(ByVal parm As Parameter) As String
 
@@ -3239,6 +3238,7 @@ Public Class SPSMUPG
                 Return tmpString
             Catch oExcept As Exception
                 System.Windows.Forms.MessageBox.Show(oExcept.TargetSite.Name & ": " & oExcept.Message & Environment.NewLine & oExcept.StackTrace, SPSM.g_strRuntimeErrormsg, MessageBoxButtons.OK)
+                Return parm.Value
             End Try
 
         End Function
@@ -4350,13 +4350,13 @@ Public Class SPSMUPG
             Dim columnValue As String
 
             Try
-                While Not CurrentLine.StartsWith("+")
+                While Not CurrentLine.StartsWith("+") AndAlso m_EOF = False
                     GetNextLine()
                 End While
 
                 strFooter = GetNextLine()
 
-                While Not GetNextLine().StartsWith("+")
+                While Not GetNextLine().StartsWith("+") AndAlso m_EOF = False
                     strFooter = strFooter & Convert.ToString(ChrW(12)) & CurrentLine
                 End While
 
@@ -4420,8 +4420,8 @@ Public Class SPSMUPG
 
         ''' <summary>
         ''' Collects non-blank lines as the header until a line starts with the table or
-        ''' distribution word. A blank line at the end of the stream sets m_EOF, and blank lines
-        ''' elsewhere are passed over.
+        ''' distribution word, or the stream ends. A blank line at the end of the stream sets
+        ''' m_EOF, and blank lines elsewhere are passed over.
         ''' </summary>
         Private Function ReadHeader() As String
 
@@ -4465,6 +4465,7 @@ Public Class SPSMUPG
                     ' After this read, the table test also accepts lines starting with the English
                     ' "Table", so French reports may use either word.
                     GetNextLine()
+                    If m_EOF = True Then Exit Do
 
                     ' Language and serverS
                     blnIsTable = CurrentLine.Trim().StartsWith(m_strWordTable) Or CurrentLine.Trim().StartsWith("Table")

@@ -1000,7 +1000,7 @@ Partial Public Class UpgradeInterface
                     If Not paramTO Is Nothing AndAlso paramTO.Name = paramFrom.Name AndAlso _
                         StrComp(paramFrom.Value.Trim, "") <> 0 Then
                         'need to be assure that a hidden parameter from the original simulation is replaced in the converted simulation. Can not tranfer it since it is hidden.
-                        If Not paramTO.Hidden AndAlso Not bolVal Then
+                        If Not BolIsHiddenParm AndAlso Not bolVal Then
                             bolVal = True
                             modifiedParams = New Collections.Specialized.StringCollection
                         End If
@@ -1054,7 +1054,8 @@ Partial Public Class UpgradeInterface
                 Next
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.TargetSite.Name & ": " & ex.Message & Environment.NewLine & ex.StackTrace, g_strRuntimeErrormsg, MessageBoxButtons.OK)
+            ' DoStep7 shows and logs the error and saves nothing, so no user value is lost unseen.
+            Throw
         End Try
     End Sub
 

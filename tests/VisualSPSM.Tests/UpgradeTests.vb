@@ -89,6 +89,19 @@ Public Class UpgradeTests
         Assert.Equal("1500.00", frmMain.m_objSimulation.VariantTaxTransferParameters("CHILDBEN").Value.Trim)
     End Sub
 
+    ' Options' format check on loading: the default files of the reference folder are read and checked without a message.
+    <Fact>
+    Public Sub WizardWithTheFormatCheckOnLoadingWritesTheNewSimulation()
+        g_blnEnableFormatCheckOnLoadingSim = True
+        Try
+            AnswerModals(Sub() RunPrivate(NewWizard(), "GoToStep", 1), "new")
+        Finally
+            g_blnEnableFormatCheckOnLoadingSim = False
+        End Try
+        Assert.Equal({String.Format(g_objResources.GetString("UPG_SAVED_FILES_TO"), m_strDir & "\new")}, m_colMessages.ToArray)
+        Assert.Contains("CHILDBEN      1500.00", File.ReadAllText(Path.Combine(m_strDir, "new_V.mpr")))
+    End Sub
+
     <Fact>
     Public Sub StepTwoRefusesBaseMethodThree()
         Dim strCpr As String = Path.Combine(m_strDir, "old.cpr")
