@@ -4219,6 +4219,8 @@ Public Class SPSMUPG
                 Else
                     Me.m_objParentSimulation.Tables.Clear()
                     m_EOF = False
+                    ' CurrentLine is shared and still holds the last line of any earlier read.
+                    CurrentLine = Nothing
 
                     If File.Exists(strFilePath & "\" & strFileName) Then
                         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("ISO8859-1")
