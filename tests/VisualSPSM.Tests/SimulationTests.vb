@@ -225,18 +225,23 @@ Public Class SimulationTests
         Assert.Matches("(?m)^NHH\s+5\b", File.ReadAllText(Path.Combine(strFolder, "ctl.cpd")))
     End Sub
 
-    <Fact>
-    Public Sub ReadParameterFileTakesTheValuesAndMarksThem()
-        Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
-        ' Another simulation's variant file, with another child benefit.
-        Dim strFile As String = Path.Combine(TestEnvironment.NewTemporaryFolder(), "other_V.mpr")
-        File.WriteAllLines(strFile, File.ReadAllLines(Path.Combine(TestEnvironment.SPSDFolder, "ba05.mpr")).Select(Function(s) If(s.StartsWith("CHILDBEN "), "CHILDBEN      2500.00", s)))
+    ' File > Read Parameter File with strFile, read as the variant's file.
+    Private Sub ReadVariantFile(ByVal frmMain As MDI, ByVal strFile As String)
         TestEnvironment.AnswerModals(Sub() frmMain.mnuFileReadParameterFile.PerformClick(), m_colMessages, strFile,
                                      Sub(frm)
                                          Dim frmSelect As Global.VisualZALBEZO.SelectBaseVariant = CType(frm, Global.VisualZALBEZO.SelectBaseVariant)
                                          frmSelect.optVariant.Checked = True
                                          frmSelect.btnOK.PerformClick()
                                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReadParameterFileTakesTheValuesAndMarksThem()
+        Dim frmMain As MDI = TestEnvironment.NewSimulationInMainWindow(m_colMessages)
+        ' Another simulation's variant file, with another child benefit.
+        Dim strFile As String = Path.Combine(TestEnvironment.NewTemporaryFolder(), "other_V.mpr")
+        File.WriteAllLines(strFile, File.ReadAllLines(Path.Combine(TestEnvironment.SPSDFolder, "ba05.mpr")).Select(Function(s) If(s.StartsWith("CHILDBEN "), "CHILDBEN      2500.00", s)))
+        ReadVariantFile(frmMain, strFile)
         Assert.Empty(m_colMessages)
         Assert.Equal("2500.00", frmMain.m_objSimulation.VariantTaxTransferParameters("CHILDBEN").Value.Trim)
         Assert.Equal("1200.00", frmMain.m_objSimulation.BaseTaxTransferParameters("CHILDBEN").Value.Trim)
@@ -245,12 +250,7 @@ Public Class SimulationTests
 
         ' A lookup without rows: the file is still read, and the empty value is kept, to be corrected.
         File.WriteAllLines(strFile, File.ReadAllLines(Path.Combine(TestEnvironment.SPSDFolder, "ba05.mpr")).Where(Function(s) Not s.EndsWith("0.050") AndAlso Not s.EndsWith("0.080") AndAlso Not s.EndsWith("0.000")).Select(Function(s) s.Replace("SURTAX       3", "SURTAX       0")))
-        TestEnvironment.AnswerModals(Sub() frmMain.mnuFileReadParameterFile.PerformClick(), m_colMessages, strFile,
-                                     Sub(frm)
-                                         Dim frmSelect As Global.VisualZALBEZO.SelectBaseVariant = CType(frm, Global.VisualZALBEZO.SelectBaseVariant)
-                                         frmSelect.optVariant.Checked = True
-                                         frmSelect.btnOK.PerformClick()
-                                     End Sub)
+        ReadVariantFile(frmMain, strFile)
         Assert.DoesNotContain(g_strMDI_INCOMPATIBLE_TT_PARAM_FILE, m_colMessages)
         Assert.Equal("", frmMain.m_objSimulation.VariantTaxTransferParameters("SURTAX").Value)
     End Sub
